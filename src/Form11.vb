@@ -205,7 +205,7 @@ Public Class Form11
                         While (rs.Read())
                             conta = conta + 1
                             ' Keys count from 1 in id order, so the third action gets "73-azione".
-                            a(7).Nodes.Add("7" & conta & "-" & "azione", rs("1"))
+                            MDIParent1.a(7).Nodes.Add("7" & conta & "-" & "azione", rs("1"))
                         End While
                     End If
                 End If
@@ -367,7 +367,7 @@ Public Class Form11
 
                         While (rs.Read())
                             conta = conta + 1
-                            a(7).Nodes.Add("7" & conta & "-" & "azione", rs("1"))
+                            MDIParent1.a(7).Nodes.Add("7" & conta & "-" & "azione", rs("1"))
                         End While
                     End If
                 End If

@@ -66,7 +66,7 @@ Partial Public Class MDIParent1
         Dim St As System.IO.StreamReader
         ' Each non-empty line of trw.txt needs at least four fields separated by ";": node key,
         ' parent key, text and a key suffix. A parent key of "0" makes a root node. Any other
-        ' parent must appear on an earlier line, because it is looked up in c.
+        ' parent must appear on an earlier line, because it is looked up in a.
         St = New System.IO.StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\" & "trw.txt", System.Text.Encoding.UTF8)
 
         Dim sp As Array
@@ -84,10 +84,10 @@ Partial Public Class MDIParent1
                 vat = sp(3)
 
                 If tc = "0" Then
-                    c(es) = TreeView1.Nodes.Add(es & "-" & vat, val)
+                    a(es) = TreeView1.Nodes.Add(es & "-" & vat, val)
 
                 Else
-                    c(es) = (c(tc).Nodes.Add(es & "-" & vat, val))
+                    a(es) = (a(tc).Nodes.Add(es & "-" & vat, val))
                 End If
 
             End If
@@ -164,10 +164,10 @@ Partial Public Class MDIParent1
                     val = sp(2)
                     vat = sp(3)
                     If tc = "0" Then
-                        c(es) = TreeView1.Nodes.Add(es & "-" & vat, val)
+                        a(es) = TreeView1.Nodes.Add(es & "-" & vat, val)
 
                     Else
-                        c(es) = (c(tc).Nodes.Add(es & "-" & vat, val))
+                        a(es) = (a(tc).Nodes.Add(es & "-" & vat, val))
                     End If
 
                 End If
@@ -192,7 +192,7 @@ Partial Public Class MDIParent1
                     ' Every row of table 5, in ascending id order, becomes one action node under
                     ' the node with key 3. That node must therefore be defined in trw.txt. For
                     ' example, id 12 gets the key "712-azione".
-                    c(3).Nodes.Add("7" & dr1("id") & "-" & "azione", dr1("1"))
+                    a(3).Nodes.Add("7" & dr1("id") & "-" & "azione", dr1("1"))
                     ncicli = ncicli + 1
                 Loop
                 connessione.Close()
@@ -293,9 +293,9 @@ Partial Public Class MDIParent1
                 vat = sp(3)
 
                 If tc = "0" Then
-                    c(es) = TreeView1.Nodes.Add(es & "-" & vat, val)
+                    a(es) = TreeView1.Nodes.Add(es & "-" & vat, val)
                 Else
-                    c(es) = (c(tc).Nodes.Add(es & "-" & vat, val))
+                    a(es) = (a(tc).Nodes.Add(es & "-" & vat, val))
                 End If
             End If
         Loop Until tex Is Nothing
@@ -315,7 +315,7 @@ Partial Public Class MDIParent1
         Do While dr1.Read()
             ' Same action nodes as in OpenFile: each row of table 5 becomes a child of node 3,
             ' with key "7" & id & "-azione".
-            c(3).Nodes.Add("7" & dr1("id") & "-" & "azione", dr1("1"))
+            a(3).Nodes.Add("7" & dr1("id") & "-" & "azione", dr1("1"))
             ncicli = ncicli + 1
         Loop
         connessione.Close()

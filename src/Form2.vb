@@ -1,0 +1,6 @@
+''' <summary>
+''' A screen that the tree and the File menu only open, hide and close.
+''' </summary>
+Public Class Form2
+    Inherits System.Windows.Forms.Form
+End Class
