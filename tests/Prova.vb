@@ -1,0 +1,102 @@
+Imports System.Threading
+
+''' <summary>
+''' Test helpers: every test body runs on one STA thread, as the program runs on one UI thread;
+''' modal windows (message boxes, file dialogs, Form8, Form13) are answered from a timer on it.
+''' </summary>
+Public Module Prova
+    Private ReadOnly lavori As New System.Collections.Concurrent.BlockingCollection(Of Action)
+    Private filo As Thread
+    Private risposte As New List(Of Func(Of Form, Boolean))
+    Private WithEvents orologio As System.Windows.Forms.Timer
+
+    ''' <summary>Runs body on the UI thread and rethrows what it throws.</summary>
+    Public Sub Esegui(ByVal body As Action)
+        SyncLock lavori
+            If filo Is Nothing Then
+                filo = New Thread(Sub()
+                                      orologio = New System.Windows.Forms.Timer With {.Interval = 100}
+                                      For Each lavoro In lavori.GetConsumingEnumerable()
+                                          lavoro()
+                                      Next
+                                  End Sub)
+                filo.SetApartmentState(ApartmentState.STA)
+                filo.IsBackground = True
+                filo.Start()
+            End If
+        End SyncLock
+        Dim errore As Exception = Nothing
+        Dim fatto As New ManualResetEventSlim()
+        lavori.Add(Sub()
+                       Try
+                           body()
+                       Catch ex As Exception
+                           errore = ex
+                       Finally
+                           risposte.Clear()
+                           orologio.Stop()
+                           fatto.Set()
+                       End Try
+                   End Sub)
+        fatto.Wait()
+        If errore IsNot Nothing Then Throw New Exception(errore.Message, errore)
+    End Sub
+
+    ''' <summary>Answers the next open window for which risposta returns True (call from Esegui).</summary>
+    Public Sub Rispondi(ByVal risposta As Func(Of Form, Boolean))
+        risposte.Add(risposta)
+        orologio.Start()
+    End Sub
+
+    Private Sub orologio_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles orologio.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If risposte.Count > 0 AndAlso f.Visible AndAlso risposte(0)(f) Then risposte.RemoveAt(0)
+        Next
+    End Sub
+
+    ''' <summary>Closes a message box, returning its text.</summary>
+    Public Function ChiudiMessaggio(ByVal testi As List(Of String)) As Func(Of Form, Boolean)
+        Return Function(f)
+                   If f.GetType().Name <> "MessageBoxForm" Then Return False
+                   testi.Add(f.Text)
+                   f.Close()
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>Types percorso into an open or save file dialog and confirms it.</summary>
+    Public Function ScegliFile(ByVal percorso As String) As Func(Of Form, Boolean)
+        Return Function(f)
+                   If f.GetType().Name <> "DialogForm" Then Return False
+                   f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = percorso
+                   f.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>The program's default form instances (My.Forms).</summary>
+    Friend ReadOnly Property Forme As Global.WindowsApplication1.My.MyProject.MyForms
+        Get
+            Return Global.WindowsApplication1.My.MyProject.Forms
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Installs the shipped language files where the program reads them, with "it" chosen unless
+    ''' scelta is False, loads generale, clears the session (azzera) and returns a fresh evaluation
+    ''' copied from db1.mdb as nomefera.
+    ''' </summary>
+    Public Function Prepara(Optional ByVal scelta As Boolean = True) As String
+        Dim qui = IO.Path.GetDirectoryName(GetType(MDIParent1).Assembly.Location)
+        Dim lingua = My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "/Lingua"
+        My.Computer.FileSystem.CopyDirectory(qui & "/Lingua", lingua, True)
+        IO.File.Delete(lingua & "/setuplingue.txt")
+        If scelta Then IO.File.WriteAllText(lingua & "/setuplingue.txt", "it")
+        variabilelingua = "it"
+        generale = ("" & vbLf & IO.File.ReadAllText(lingua & "/it/it-gen.txt")).Split(CChar(vbLf))
+        Forme.MDIParent1.azzera()
+        nomefera = IO.Path.GetTempFileName()
+        IO.File.Copy(qui & "/db1.mdb", nomefera, True)
+        Return nomefera
+    End Function
+End Module
