@@ -1,5 +1,7 @@
 Imports System.Threading
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Test helpers: every test body runs on one STA thread, as the program runs on one UI thread;
 ''' modal windows (message boxes, file dialogs, Form8, Form13) are answered from a timer on it.
