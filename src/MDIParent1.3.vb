@@ -421,9 +421,9 @@ Partial Public Class MDIParent1
                                     If elsep = "op" Then
                                         If conte > 0 Then
                                             stampa1 = dato2.ToString
+                                            stampa2 = ""
                                             If mags(ordine2 - 1).ToString <> "-" Then
                                                 Try
-                                                    stampa2 = ""
                                                     split5 = Split(mags(ordine2 - 1).ToString, "-")
                                                     quale = split5(2)
                                                     stampa2 = lista(quale)
@@ -544,6 +544,8 @@ Partial Public Class MDIParent1
                     contoo = ncomando1.ExecuteScalar()
                     conte = contoo
                     If conte = 0 Then
+                        contatore41 = contatore41 + 1
+                        page.addText(generale(7) & contatore41, 300, 10, document.getFontReference(sharpPDF.Enumerators.predefinedFont.csHelvetica), 8)
                         page = document.addPage()
                         finecicloriga = 750
                     End If
