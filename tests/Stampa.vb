@@ -1,0 +1,74 @@
+''' <summary>Stampa valutazione: the report of an evaluation, written as a PDF where the user says.</summary>
+Public Class Stampa
+    Private Shared Sub Inserisci(ByVal cn As System.Data.OleDb.OleDbConnection, ByVal tabella As String, ByVal colonne As String, ByVal valori As IEnumerable(Of Object))
+        Dim comando As New System.Data.OleDb.OleDbCommand("Insert into " & tabella & "(" & colonne & ") values(" & String.Join(",", valori.Select(Function(v) "?")) & ")", cn)
+        For Each v In valori
+            comando.Parameters.AddWithValue("?", v)
+        Next
+        comando.ExecuteNonQuery()
+    End Sub
+
+    ''' <summary>A line of text as the PDF's content stream holds it.</summary>
+    Private Shared Function Riga(ByVal s As String) As String
+        Return "(" & s.Replace("(", "\(").Replace(")", "\)") & ")"
+    End Function
+
+    <Fact>
+    Public Sub StampaLaValutazioneConLeAzioniELeRisposte()
+        Dim pdf As String = IO.Path.GetTempFileName() & ".pdf"
+        Dim attese As New List(Of String)
+        Dim messaggi As New List(Of String)
+        Esegui(Sub()
+                   Dim cn As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & Prepara())
+                   cn.Open()
+                   Inserisci(cn, "1", "1,2,3,4,5,6,7", {"Uffici 2024", "Officina Rossi", "Via Po 1", "Amministrazione", "3/5/2024", "Carla Verdi", "Nessuna"})
+                   attese.AddRange({Riga(generale(136)), Riga(generale(137)), ": Officina Rossi)", ": Carla Verdi)", Riga(generale(8)), Riga(generale(13))})
+                   ' Sheet 6 of each action answers every position by its type, as Form6 saves it.
+                   Dim righe = IO.File.ReadAllLines(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "/Lingua/it/f6-it.txt").Skip(1)
+                   For id As Integer = 1 To 2
+                       Inserisci(cn, "5", "id,1,2,3,4,5", {id, "Azione " & id, "Descrizione " & id, "", "Mario", "Bianchi"})
+                       attese.Add(Riga(generale(10) & ": Azione " & id))
+                       Dim valori As New List(Of Object)
+                       For Each r In righe
+                           Dim campi = r.Split(";"c), tipo = campi(2).Split({"--"}, StringSplitOptions.None)
+                           Dim posizione = valori.Count + 1
+                           ' Action 2 leaves its op rows unanswered ("-"): they print an empty answer.
+                           valori.Add(If(tipo(0) = "tb", "risposta " & posizione & "-" & id, If(tipo(0) = "cb", "0--" & tipo(1), If(id = 1, "Fp6-" & posizione & "-1", "-"))))
+                           attese.Add(Riga(" - " & campi(1) & ": " & If(tipo(0) = "tb", valori.Last(), If(tipo(0) = "op" AndAlso id = 2, "", tipo(1)))))
+                       Next
+                       Dim colonne = String.Join(",", Enumerable.Range(1, valori.Count)) & ",id"
+                       valori.Add(id)
+                       Inserisci(cn, "6", colonne, valori)
+                   Next
+                   cn.Close()
+                   Rispondi(ScegliFile(pdf))
+                   Rispondi(ChiudiMessaggio(messaggi))
+                   Forme.MDIParent1.PrintToolStripButton.PerformClick()
+               End Sub)
+        Dim testo = IO.File.ReadAllText(pdf, Text.Encoding.GetEncoding(28591))
+        For Each attesa In attese
+            Assert.Contains(attesa, testo)
+        Next
+        ' Every page carries its number.
+        Dim pagine = CInt(Text.RegularExpressions.Regex.Match(testo, "/Count (\d+)").Groups(1).Value)
+        For numero As Integer = 1 To pagine
+            Assert.Contains(Riga(generale(7) & numero), testo)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub UnSalvataggioAnnullatoNonScriveNienteENonApre()
+        Dim messaggi As New List(Of String)
+        Esegui(Sub()
+                   Prepara()
+                   Rispondi(Function(f)
+                                If f.GetType().Name <> "DialogForm" Then Return False
+                                f.Controls.OfType(Of Button)().First(Function(b) b.Text = "Cancel").PerformClick()
+                                Return True
+                            End Function)
+                   Rispondi(ChiudiMessaggio(messaggi))
+                   Forme.MDIParent1.PrintToolStripButton.PerformClick()
+               End Sub)
+        Assert.Empty(messaggi)
+    End Sub
+End Class
