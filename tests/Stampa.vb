@@ -46,6 +46,7 @@ Public Class Stampa
                    Forme.MDIParent1.PrintToolStripButton.PerformClick()
                End Sub)
         Dim testo = IO.File.ReadAllText(pdf, Text.Encoding.GetEncoding(28591))
+        IO.File.Delete(pdf)
         For Each attesa In attese
             Assert.Contains(attesa, testo)
         Next
