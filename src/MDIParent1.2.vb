@@ -113,6 +113,7 @@ Partial Public Class MDIParent1
 
         'struttura treeview
 
+        TreeView1.Nodes.Clear()
         avv = New System.IO.StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData + "\Lingua\" + variabilelingua + "\trw.txt", System.Text.Encoding.UTF8)
 
         ' Each line is number;parent;text;tag, and parent 0 means a root node. A parent's line

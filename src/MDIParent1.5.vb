@@ -481,6 +481,7 @@ Partial Public Class MDIParent1
 
             ' Each line holds nome;livello;desc;immagine. Livello "0" adds a root node. Any other
             ' livello names the parent, which must appear earlier in the file.
+            TreeView1.Nodes.Clear()
             lettura = New StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\trw.txt", System.Text.Encoding.UTF8)
             Do
                 testo = lettura.ReadLine
@@ -508,9 +509,10 @@ Partial Public Class MDIParent1
 
 
             With Form8
+                ' Form8 already open as the modal start dialog (its Lingua button) stays modal.
+                If Not .Modal Then .MdiParent = Me
                 .Show()
                 Form8.Left = 260
-                .MdiParent = Me
                 .Text = generale(46)
 
                 .Button1.Text = generale(47)
