@@ -38,7 +38,7 @@ Public Module Prova
                            fatto.Set()
                        End Try
                    End Sub)
-        fatto.Wait()
+        If Not fatto.Wait(TimeSpan.FromMinutes(2)) Then Throw New TimeoutException("a window waits for an answer")
         If errore IsNot Nothing Then Throw New Exception(errore.Message, errore)
     End Sub
 
