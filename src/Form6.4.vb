@@ -319,8 +319,15 @@ Partial Public Class Form6
         lb1(ida).Font = fff
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
+    ''' <summary>
+    ''' Salva e chiudi of the OCRA pages: saves the right side, the left side and the
+    ''' complementary factors to tables 14, 15 and 16, then goes back to Form9 as Annulla does.
+    ''' </summary>
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        salvascheda(14, tb1, cb1, cp1)
+        salvascheda(15, otb1, ocb1, ocp1)
+        salvascheda(16, utb1, ucb1, ucp1)
+        Button10_Click(Button10, e)
     End Sub
 
     Private Sub Panel1_Paint(ByVal sender As System.Object, _

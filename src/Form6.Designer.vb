@@ -72,7 +72,7 @@ Partial Class Form6
         InitializeComponent()
     End Sub
 
-    Private Sub Button1_ControlAdded(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ControlEventArgs)
+    Private Sub Button1_ControlAdded(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ControlEventArgs) Handles Button1.ControlAdded
 
     End Sub
 
