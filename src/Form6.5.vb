@@ -2,17 +2,17 @@ Partial Public Class Form6
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Refills one condition dropdown in cb1 from the choice index indiceca. ca has the form
-    ''' "prefix-n". Only the prefixes Fp14 and Fp15 with n of 7, 9, 11, 13 or 15 are handled, and n
-    ''' is also the cb1 slot refilled. So cb1 must hold filled entries up to index 15 before this
-    ''' runs. Any other ca leaves every list as it was.
+    ''' Refills one condition dropdown from the choice index indiceca. ca has the form
+    ''' "prefix-n". Only the prefixes Fp14 (cb1, right side) and Fp15 (ocb1, left side) with n of
+    ''' 7, 9, 11, 13 or 15 are handled, and n is also the slot refilled. So that array must hold
+    ''' filled entries up to index 15 before this runs. Any other ca leaves every list as it was.
     ''' </summary>
     Public Sub cambiaval1(ByVal ca As String, ByVal indiceca As Integer)
         ' A value with no "-" gives a one-element array, so ar(0) is the whole string and no
         ' branch below matches it.
         Dim ar As String() = Split(ca, "-")
-        ' Fp14 and Fp15 refill the same cb1 slots with the same lists. A change to one group's
-        ' options must be repeated in the other to keep them alike.
+        ' Fp14 and Fp15 refill the same slots of cb1 and ocb1 with the same lists. A change to one
+        ' group's options must be repeated in the other to keep them alike.
         If ar(0) = "Fp14" Then
             ' Example: "Fp14-7" with indiceca 4 turns cb1(7) into the blank entry plus four
             ' instalment options.
@@ -150,118 +150,118 @@ Partial Public Class Form6
                 End If
             End If
         End If
-        ' Same scheme as the Fp14 group above, applied to the Fp15 values.
+        ' Same scheme as the Fp14 group above, applied to the Fp15 values of the left side (ocb1).
         If ar(0) = "Fp15" Then
             If ca = "Fp15-7" Then
                 ' Same index rules as for Fp14: 2 and 3 discounts, 4 instalments, 0 and 1 blank
                 ' only.
                 If indiceca = 3 Or indiceca = 2 Then
-                    cb1(7).Items.Clear()
-                    cb1(7).Items.Add("")
-                    cb1(7).Items.Add("2 " & generale(83) & " 10 " & generale(81))
-                    cb1(7).Items.Add("1% " & generale(84))
-                    cb1(7).Items.Add("5% " & generale(84))
-                    cb1(7).Items.Add(generale(85) & " 10% " & generale(84))
+                    ocb1(7).Items.Clear()
+                    ocb1(7).Items.Add("")
+                    ocb1(7).Items.Add("2 " & generale(83) & " 10 " & generale(81))
+                    ocb1(7).Items.Add("1% " & generale(84))
+                    ocb1(7).Items.Add("5% " & generale(84))
+                    ocb1(7).Items.Add(generale(85) & " 10% " & generale(84))
                 End If
                 If indiceca = 4 Then
-                    cb1(7).Items.Clear()
-                    cb1(7).Items.Add("")
-                    cb1(7).Items.Add("1/3 " & generale(84))
-                    cb1(7).Items.Add(generale(86))
-                    cb1(7).Items.Add(generale(87))
-                    cb1(7).Items.Add(generale(88))
+                    ocb1(7).Items.Clear()
+                    ocb1(7).Items.Add("")
+                    ocb1(7).Items.Add("1/3 " & generale(84))
+                    ocb1(7).Items.Add(generale(86))
+                    ocb1(7).Items.Add(generale(87))
+                    ocb1(7).Items.Add(generale(88))
                 End If
                 If indiceca = 0 Or indiceca = 1 Then
-                    cb1(7).Items.Clear()
-                    cb1(7).Items.Add("")
+                    ocb1(7).Items.Clear()
+                    ocb1(7).Items.Add("")
                 End If
             End If
             If ca = "Fp15-9" Then
                 If indiceca = 3 Or indiceca = 2 Then
-                    cb1(9).Items.Clear()
-                    cb1(9).Items.Add("")
-                    cb1(9).Items.Add("2 " & generale(83) & " 10 " & generale(81))
-                    cb1(9).Items.Add("1% " & generale(84))
-                    cb1(9).Items.Add("5% " & generale(84))
-                    cb1(9).Items.Add(generale(85) & " 10% " & generale(84))
+                    ocb1(9).Items.Clear()
+                    ocb1(9).Items.Add("")
+                    ocb1(9).Items.Add("2 " & generale(83) & " 10 " & generale(81))
+                    ocb1(9).Items.Add("1% " & generale(84))
+                    ocb1(9).Items.Add("5% " & generale(84))
+                    ocb1(9).Items.Add(generale(85) & " 10% " & generale(84))
                 End If
                 If indiceca = 4 Then
-                    cb1(9).Items.Clear()
-                    cb1(9).Items.Add("")
-                    cb1(9).Items.Add("1/3 " & generale(84))
-                    cb1(9).Items.Add(generale(86))
-                    cb1(9).Items.Add(generale(87))
-                    cb1(9).Items.Add(generale(88))
+                    ocb1(9).Items.Clear()
+                    ocb1(9).Items.Add("")
+                    ocb1(9).Items.Add("1/3 " & generale(84))
+                    ocb1(9).Items.Add(generale(86))
+                    ocb1(9).Items.Add(generale(87))
+                    ocb1(9).Items.Add(generale(88))
                 End If
                 If indiceca = 0 Or indiceca = 1 Then
-                    cb1(9).Items.Clear()
-                    cb1(9).Items.Add("")
+                    ocb1(9).Items.Clear()
+                    ocb1(9).Items.Add("")
                 End If
             End If
             If ca = "Fp15-11" Then
                 If indiceca = 3 Or indiceca = 2 Then
-                    cb1(11).Items.Clear()
-                    cb1(11).Items.Add("")
-                    cb1(11).Items.Add("2 " & generale(83) & " 10 " & generale(81))
-                    cb1(11).Items.Add("1% " & generale(84))
-                    cb1(11).Items.Add("5% " & generale(84))
-                    cb1(11).Items.Add(generale(85) & " 10% " & generale(84))
+                    ocb1(11).Items.Clear()
+                    ocb1(11).Items.Add("")
+                    ocb1(11).Items.Add("2 " & generale(83) & " 10 " & generale(81))
+                    ocb1(11).Items.Add("1% " & generale(84))
+                    ocb1(11).Items.Add("5% " & generale(84))
+                    ocb1(11).Items.Add(generale(85) & " 10% " & generale(84))
                 End If
                 If indiceca = 4 Then
-                    cb1(11).Items.Clear()
-                    cb1(11).Items.Add("")
-                    cb1(11).Items.Add("1/3 " & generale(84))
-                    cb1(11).Items.Add(generale(86))
-                    cb1(11).Items.Add(generale(87))
-                    cb1(11).Items.Add(generale(88))
+                    ocb1(11).Items.Clear()
+                    ocb1(11).Items.Add("")
+                    ocb1(11).Items.Add("1/3 " & generale(84))
+                    ocb1(11).Items.Add(generale(86))
+                    ocb1(11).Items.Add(generale(87))
+                    ocb1(11).Items.Add(generale(88))
                 End If
                 If indiceca = 0 Or indiceca = 1 Then
-                    cb1(11).Items.Clear()
-                    cb1(11).Items.Add("")
+                    ocb1(11).Items.Clear()
+                    ocb1(11).Items.Add("")
                 End If
             End If
             If ca = "Fp15-13" Then
                 If indiceca = 3 Or indiceca = 2 Then
-                    cb1(13).Items.Clear()
-                    cb1(13).Items.Add("")
-                    cb1(13).Items.Add("2 " & generale(83) & " 10 " & generale(81))
-                    cb1(13).Items.Add("1% " & generale(84))
-                    cb1(13).Items.Add("5% " & generale(84))
-                    cb1(13).Items.Add(generale(85) & " 10% " & generale(84))
+                    ocb1(13).Items.Clear()
+                    ocb1(13).Items.Add("")
+                    ocb1(13).Items.Add("2 " & generale(83) & " 10 " & generale(81))
+                    ocb1(13).Items.Add("1% " & generale(84))
+                    ocb1(13).Items.Add("5% " & generale(84))
+                    ocb1(13).Items.Add(generale(85) & " 10% " & generale(84))
                 End If
                 If indiceca = 4 Then
-                    cb1(13).Items.Clear()
-                    cb1(13).Items.Add("")
-                    cb1(13).Items.Add("1/3 " & generale(84))
-                    cb1(13).Items.Add(generale(86))
-                    cb1(13).Items.Add(generale(87))
-                    cb1(13).Items.Add(generale(88))
+                    ocb1(13).Items.Clear()
+                    ocb1(13).Items.Add("")
+                    ocb1(13).Items.Add("1/3 " & generale(84))
+                    ocb1(13).Items.Add(generale(86))
+                    ocb1(13).Items.Add(generale(87))
+                    ocb1(13).Items.Add(generale(88))
                 End If
                 If indiceca = 0 Or indiceca = 1 Then
-                    cb1(13).Items.Clear()
-                    cb1(13).Items.Add("")
+                    ocb1(13).Items.Clear()
+                    ocb1(13).Items.Add("")
                 End If
             End If
             If ca = "Fp15-15" Then
                 If indiceca Or indiceca = 2 Then
-                    cb1(15).Items.Clear()
-                    cb1(15).Items.Add("")
-                    cb1(15).Items.Add("2 " & generale(83) & " 10 " & generale(81))
-                    cb1(15).Items.Add("1% " & generale(84))
-                    cb1(15).Items.Add("5% " & generale(84))
-                    cb1(15).Items.Add(generale(85) & " 10% " & generale(84))
+                    ocb1(15).Items.Clear()
+                    ocb1(15).Items.Add("")
+                    ocb1(15).Items.Add("2 " & generale(83) & " 10 " & generale(81))
+                    ocb1(15).Items.Add("1% " & generale(84))
+                    ocb1(15).Items.Add("5% " & generale(84))
+                    ocb1(15).Items.Add(generale(85) & " 10% " & generale(84))
                 End If
                 If indiceca = 4 Then
-                    cb1(15).Items.Clear()
-                    cb1(15).Items.Add("")
-                    cb1(15).Items.Add("1/3 " & generale(84))
-                    cb1(15).Items.Add(generale(86))
-                    cb1(15).Items.Add(generale(87))
-                    cb1(15).Items.Add(generale(88))
+                    ocb1(15).Items.Clear()
+                    ocb1(15).Items.Add("")
+                    ocb1(15).Items.Add("1/3 " & generale(84))
+                    ocb1(15).Items.Add(generale(86))
+                    ocb1(15).Items.Add(generale(87))
+                    ocb1(15).Items.Add(generale(88))
                 End If
                 If indiceca = 0 Or indiceca = 1 Then
-                    cb1(15).Items.Clear()
-                    cb1(15).Items.Add("")
+                    ocb1(15).Items.Clear()
+                    ocb1(15).Items.Add("")
                 End If
             End If
 
