@@ -23,7 +23,7 @@ Partial Public Class Form6
         End If
         Label1.Text = generale(130)
         Button3.Text = generale(117)
-        Button2.Text = generale(117)
+        Button2.Text = generale(79)
         Button4.Text = generale(119)
         Button5.Text = generale(120)
         Button6.Text = generale(121)
