@@ -65,7 +65,7 @@ Partial Public Class Form6
                             pb(nro).Size = New Size(20, 20)
                             pb(nro).Parent = pp7(cicli)
                             If sext(nro) <> "0" Then
-                                pb(nro).Load(Application.StartupPath & "\images\help.png")
+                                pb(nro).Load(Application.StartupPath & "/images/help.png")
                                 pb(nro).Name = String.Format("p2-{0}", nro)
                                 AddHandler pb(nro).Click, AddressOf eventoesteso
                             End If
@@ -97,7 +97,7 @@ Partial Public Class Form6
                             pb(nro).Size = New Size(20, 20)
                             pb(nro).Parent = pp1(nro)
                             If sext(nro) <> "0" Then
-                                pb(nro).Load(Application.StartupPath & "\images\help.png")
+                                pb(nro).Load(Application.StartupPath & "/images/help.png")
                                 pb(nro).Name = String.Format("p2-{0}", nro)
                                 AddHandler pb(nro).Click, AddressOf eventoesteso
                             End If
@@ -153,7 +153,7 @@ Partial Public Class Form6
                             pb(nro).Size = New Size(20, 20)
                             pb(nro).Parent = pp1(nro)
                             If sext(nro) <> "0" Then
-                                pb(nro).Load(Application.StartupPath & "\images\help.png")
+                                pb(nro).Load(Application.StartupPath & "/images/help.png")
                                 pb(nro).Name = String.Format("p2-{0}", nro)
                                 AddHandler pb(nro).Click, AddressOf eventoesteso
                             End If

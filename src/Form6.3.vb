@@ -198,7 +198,7 @@ Partial Public Class Form6
                         pb(posizione).Size = New System.Drawing.Size(20, 20)
                         pb(posizione).Parent = pp1(posizione)
                         If sext(posizione) <> "0" Then
-                            pb(posizione).Load(Application.StartupPath & "\images\help.png")
+                            pb(posizione).Load(Application.StartupPath & "/images/help.png")
                             pb(posizione).Name = String.Format("p" & formazioni & "-{0}", posizione)
                             AddHandler pb(posizione).Click, AddressOf eventoesteso
                         End If
@@ -239,7 +239,7 @@ Partial Public Class Form6
                         pb(posizione).Size = New System.Drawing.Size(20, 20)
                         pb(posizione).Parent = pp1(posizione)
                         If sext(posizione) <> "0" Then
-                            pb(posizione).Load(Application.StartupPath & "\images\help.png")
+                            pb(posizione).Load(Application.StartupPath & "/images/help.png")
                             pb(posizione).Name = String.Format("p" & formazioni & "-{0}", posizione)
                             AddHandler pb(posizione).Click, AddressOf eventoesteso
                         End If
@@ -462,7 +462,7 @@ Partial Public Class Form6
                         pb(posizione).Size = New System.Drawing.Size(20, 20)
                         pb(posizione).Parent = pp1(posizione)
                         If sext(posizione) <> "0" Then
-                            pb(posizione).Load(Application.StartupPath & "\images\help.png")
+                            pb(posizione).Load(Application.StartupPath & "/images/help.png")
                             pb(posizione).Name = String.Format("p" & formazioni & "-{0}", posizione)
                             AddHandler pb(posizione).Click, AddressOf eventoesteso
                         End If

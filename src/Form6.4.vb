@@ -9,16 +9,16 @@ Partial Public Class Form6
 
         If (sender.name = "p19-4") Then
             Form10.PictureBox1.Visible = True
-            Form10.PictureBox1.Load(Application.StartupPath + "\images\estensione_polso.gif")
+            Form10.PictureBox1.Load(Application.StartupPath + "/images/estensione_polso.gif")
         End If
         If (sender.name = "p19-5") Then
             Form10.PictureBox1.Visible = True
-            Form10.PictureBox1.Load(Application.StartupPath + "\images\flessione_polso.gif")
+            Form10.PictureBox1.Load(Application.StartupPath + "/images/flessione_polso.gif")
         End If
 
         If (sender.name = "p19-6") Then
             Form10.PictureBox1.Visible = True
-            Form10.PictureBox1.Load(Application.StartupPath + "\images\deviazione_ulnare.gif")
+            Form10.PictureBox1.Load(Application.StartupPath + "/images/deviazione_ulnare.gif")
         End If
 
         If (sender.name = "p10-15") Then
@@ -29,46 +29,46 @@ Partial Public Class Form6
 
         If (sender.name = "p22-17") Then
             Form10.PictureBox1.Visible = True
-            Form10.PictureBox1.Load(Application.StartupPath + "\images\3a.gif")
+            Form10.PictureBox1.Load(Application.StartupPath + "/images/3a.gif")
         End If
 
         If (sender.name = "p14-17") Then
             Form10.PictureBox1.Visible = True
-            Form10.PictureBox1.Load(Application.StartupPath + "\images\3a.gif")
+            Form10.PictureBox1.Load(Application.StartupPath + "/images/3a.gif")
         End If
         If (sender.name = "p14-18") Then
             Form10.PictureBox1.Visible = True
-            Form10.PictureBox1.Load(Application.StartupPath + "\images\2a.gif")
+            Form10.PictureBox1.Load(Application.StartupPath + "/images/2a.gif")
         End If
         If (sender.name = "p14-19") Then
             Form10.PictureBox1.Visible = True
-            Form10.PictureBox1.Load(Application.StartupPath + "\images\p2.gif")
+            Form10.PictureBox1.Load(Application.StartupPath + "/images/p2.gif")
         End If
         If (sender.name = "p14-20") Then
             Form10.PictureBox1.Visible = True
-            Form10.PictureBox1.Load(Application.StartupPath + "\images\d1.gif")
+            Form10.PictureBox1.Load(Application.StartupPath + "/images/d1.gif")
         End If
         If (sender.name = "p15-17") Then
             Form10.PictureBox1.Visible = True
-            Form10.PictureBox1.Load(Application.StartupPath + "\images\3a.gif")
+            Form10.PictureBox1.Load(Application.StartupPath + "/images/3a.gif")
         End If
         If (sender.name = "p15-18") Then
             Form10.PictureBox1.Visible = True
-            Form10.PictureBox1.Load(Application.StartupPath + "\images\2a.gif")
+            Form10.PictureBox1.Load(Application.StartupPath + "/images/2a.gif")
         End If
         If (sender.name = "p15-19") Then
             Form10.PictureBox1.Visible = True
-            Form10.PictureBox1.Load(Application.StartupPath + "\images\p2.gif")
+            Form10.PictureBox1.Load(Application.StartupPath + "/images/p2.gif")
         End If
         If (sender.name = "p15-20") Then
             Form10.PictureBox1.Visible = True
-            Form10.PictureBox1.Load(Application.StartupPath + "\images\d1.gif")
+            Form10.PictureBox1.Load(Application.StartupPath + "/images/d1.gif")
         End If
         Dim pezzetti = Split(sender.name, "-")
         ' Any name starting with "p17" shows the same image, whatever its second part.
         If (pezzetti(0) = "p17") Then
             Form10.PictureBox1.Visible = True
-            Form10.PictureBox1.Load(Application.StartupPath + "\images\niosh.jpg")
+            Form10.PictureBox1.Load(Application.StartupPath + "/images/niosh.jpg")
         End If
         Form10.Text = "ERAuf Suggerimenti"
         Form10.Label1.Visible = True

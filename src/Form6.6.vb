@@ -109,7 +109,7 @@ Partial Public Class Form6
                         pb(partenza).Size = New Size(20, 20)
                         pb(partenza).Parent = pp1(partenza)
                         If sext(partenza) <> "0" Then
-                            pb(partenza).Load(Application.StartupPath & "\images\help.png")
+                            pb(partenza).Load(Application.StartupPath & "/images/help.png")
                             pb(partenza).Name = String.Format("p" & formazioni & "-{0}", partenza)
                             AddHandler pb(partenza).Click, AddressOf eventoesteso
                         End If
@@ -148,7 +148,7 @@ Partial Public Class Form6
                         pb(partenza).Size = New Size(20, 20)
                         pb(partenza).Parent = pp1(partenza)
                         If sext(partenza) <> "0" Then
-                            pb(partenza).Load(Application.StartupPath & "\images\help.png")
+                            pb(partenza).Load(Application.StartupPath & "/images/help.png")
                             pb(partenza).Name = String.Format("p" & formazioni & "-{0}", partenza)
                             AddHandler pb(partenza).Click, AddressOf eventoesteso
                         End If
@@ -231,7 +231,7 @@ Partial Public Class Form6
                         pb(partenza).Size = New Size(20, 20)
                         pb(partenza).Parent = pp1(partenza)
                         If sext(partenza) <> "0" Then
-                            pb(partenza).Load(Application.StartupPath & "\images\help.png")
+                            pb(partenza).Load(Application.StartupPath & "/images/help.png")
                             pb(partenza).Name = String.Format("p" & formazioni & "-{0}", partenza)
                             AddHandler pb(partenza).Click, AddressOf eventoesteso
                         End If

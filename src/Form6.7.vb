@@ -95,7 +95,7 @@ Partial Public Class Form6
                         ' the same position on every row. Only icons with help get a name and a
                         ' click handler.
                         If osext(num) <> "0" Then
-                            opb(num).Load(Application.StartupPath & "\images\help.png")
+                            opb(num).Load(Application.StartupPath & "/images/help.png")
                             opb(num).Name = (String.Format("p" & formazioni & "-{0}", num))
                             AddHandler opb(num).Click, AddressOf eventoesteso
                         End If
@@ -144,7 +144,7 @@ Partial Public Class Form6
                         opb(num).Size = New Size(20, 20)
                         opb(num).Parent = opp1(num)
                         If osext(num) <> "0" Then
-                            opb(num).Load(Application.StartupPath & "\images\help.png")
+                            opb(num).Load(Application.StartupPath & "/images/help.png")
                             opb(num).Name = (String.Format("p" & formazioni & "-{0}", num))
                             AddHandler opb(num).Click, AddressOf eventoesteso
                         End If
@@ -200,7 +200,7 @@ Partial Public Class Form6
                         opb(num).Size = New Size(20, 20)
                         opb(num).Parent = opp1(num)
                         If osext(num) <> "0" Then
-                            opb(num).Load(Application.StartupPath & "\images\help.png")
+                            opb(num).Load(Application.StartupPath & "/images/help.png")
                             opb(num).Name = (String.Format("p" & formazioni & "-{0}", num))
                             AddHandler opb(num).Click, AddressOf eventoesteso
                         End If

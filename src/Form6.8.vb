@@ -113,7 +113,7 @@ Partial Public Class Form6
                         upb(x7).Parent = upp1(x7)
                         If sext(x7) = "0" Then
                         Else
-                            upb(x7).Load(Application.StartupPath + "\images\help.png")
+                            upb(x7).Load(Application.StartupPath + "/images/help.png")
                             upb(x7).Name = String.Format("p" & formazioni & "-{0}", x7)
                             AddHandler upb(x7).Click, AddressOf eventoesteso
                         End If
@@ -158,7 +158,7 @@ Partial Public Class Form6
 
                         If sext(x7) = "0" Then
                         Else
-                            upb(x7).Load(Application.StartupPath + "\images\help.png")
+                            upb(x7).Load(Application.StartupPath + "/images/help.png")
                             upb(x7).Name = String.Format("p" & formazioni & "-{0}", x7)
                             AddHandler upb(x7).Click, AddressOf eventoesteso
                         End If
@@ -225,7 +225,7 @@ Partial Public Class Form6
 
                         If sext(x7) = "0" Then
                         Else
-                            upb(x7).Load(Application.StartupPath + "\images\help.png")
+                            upb(x7).Load(Application.StartupPath + "/images/help.png")
                             upb(x7).Name = String.Format("p" & formazioni & "-{0}", x7)
                             AddHandler upb(x7).Click, AddressOf eventoesteso
                         End If

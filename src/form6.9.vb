@@ -171,7 +171,7 @@ Partial Public Class Form6
                             ' A help flag of "0" leaves the 20x20 box empty and without a click
                             ' handler; the box is still added and takes its place in the layout.
                             If sext(cgp1) <> "0" Then
-                                pb(cgp1).Load(Application.StartupPath + "\images\" + "help.png")
+                                pb(cgp1).Load(Application.StartupPath + "/images/" + "help.png")
                                 pb(cgp1).Name = String.Format("p2-{0}", cgp1)
 
 
@@ -222,7 +222,7 @@ Partial Public Class Form6
                             pb(cgp1).Parent = pp1(cgp1)
 
                             If sext(cgp1) <> "0" Then
-                                pb(cgp1).Load(Application.StartupPath + "\images\" + "help.png")
+                                pb(cgp1).Load(Application.StartupPath + "/images/" + "help.png")
                                 pb(cgp1).Name = String.Format("p2-{0}", cgp1)
 
 
@@ -297,7 +297,7 @@ Partial Public Class Form6
                             pb(cgp1).Parent = pp1(cgp1)
 
                             If sext(cgp1) <> "0" Then
-                                pb(cgp1).Load(Application.StartupPath + "\images\" + "help.png")
+                                pb(cgp1).Load(Application.StartupPath + "/images/" + "help.png")
                                 pb(cgp1).Name = String.Format("p2-{0}", cgp1)
 
                                 AddHandler pb(cgp1).Click, AddressOf eventoesteso
