@@ -212,7 +212,7 @@ Partial Public Class Form6
                         lb1(posizione).Text = nomelinea.ToString
                         lb1(posizione).Name = String.Format("l-{0}", posizione)
                         lb1(posizione).AutoSize = False
-                        lb1(posizione).Width = 570
+                        lb1(posizione).Width = 550
                         lb1(posizione).Height = 60
                         AddHandler lb1(posizione).MouseHover, AddressOf evidenzia
                         tb1(posizione) = New TextBox()
@@ -251,7 +251,7 @@ Partial Public Class Form6
                         lb1(posizione).Text = nomelinea.ToString
                         lb1(posizione).Name = String.Format("l-{0}", posizione)
                         lb1(posizione).AutoSize = False
-                        lb1(posizione).Width = 570
+                        lb1(posizione).Width = 410
                         lb1(posizione).Height = 60
                         AddHandler lb1(posizione).MouseHover, AddressOf evidenzia
                         cb1(posizione) = New ComboBox()

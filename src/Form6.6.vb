@@ -166,7 +166,7 @@ Partial Public Class Form6
                         cb1(partenza).Parent = pp1(partenza)
                         cb1(partenza).Margin = New Windows.Forms.Padding(3, 3, 3, 10)
                         cb1(partenza).Name = String.Format("Fp" & formazioni & "-{0}", partenza)
-                        cb1(partenza).Width = 680
+                        cb1(partenza).Width = 390
                         ' SelectionChangeCommitted fires only on a user choice, so setting
                         ' SelectedIndex from saved data below does not run these handlers.
                         AddHandler cb1(partenza).SelectionChangeCommitted, AddressOf attivadisattiva

@@ -114,7 +114,7 @@ Partial Public Class Form6
                         ' Turning AutoSize off after the text is set fixes the label to this size,
                         ' so the inputs line up in one column.
                         olb1(num).AutoSize = False
-                        olb1(num).Width = 568
+                        olb1(num).Width = 550
                         olb1(num).Height = 60
 
                         ReDim Preserve otb1(0 To num)
@@ -167,7 +167,7 @@ Partial Public Class Form6
                         ocb1(num).Parent = opp1(num)
                         ocb1(num).Margin = New System.Windows.Forms.Padding(3, 3, 3, 10)
                         ocb1(num).Name = (String.Format("Fp" & formazioni & "-{0}", num))
-                        ocb1(num).Width = 680
+                        ocb1(num).Width = 280
                         ' Both handlers run on each committed selection, in the order they were
                         ' added.
                         AddHandler ocb1(num).SelectionChangeCommitted, AddressOf attivadisattiva

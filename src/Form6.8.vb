@@ -128,7 +128,7 @@ Partial Public Class Form6
                         ulb1(x7).Text = x4.ToString
                         ulb1(x7).Name = String.Format("l-{0}", x7)
                         ulb1(x7).AutoSize = False
-                        ulb1(x7).Width = 568
+                        ulb1(x7).Width = 550
                         ulb1(x7).Height = 60
                         AddHandler ulb1(x7).MouseHover, AddressOf evidenzia
 
@@ -180,7 +180,7 @@ Partial Public Class Form6
                         ucb1(x7).Parent = upp1(x7)
                         ucb1(x7).Margin = New System.Windows.Forms.Padding(3, 3, 3, 10)
                         ucb1(x7).Name = String.Format("Fp" & formazioni & "-{0}", x7)
-                        ucb1(x7).Width = 680
+                        ucb1(x7).Width = 280
                         AddHandler ucb1(x7).SelectionChangeCommitted, AddressOf attivadisattiva
                         ' Handlers run in the order they were added, so attivadisattiva runs
                         ' before cambiaval.
