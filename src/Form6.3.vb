@@ -500,10 +500,10 @@ Partial Public Class Form6
                                     ' so nothing is checked.
                                     If myreader2(posizione - 1).ToString = cp1(vart1).Name Then
                                         cp1(vart1).Checked = True
-                                        If formazioni = 18 Then
+                                        If formazioni = 18 And posizione = 1 Then
                                             ' Key 11 is position 1, choice 1. Storing it selects
-                                            ' the first length list for positions 8 and 13. Any
-                                            ' other stored choice selects the second.
+                                            ' the first length list for positions 8 and 13. The
+                                            ' other choice of position 1 selects the second.
                                             If vart1 = 11 Then
                                                 contat3 = 1
                                             Else
