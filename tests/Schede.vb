@@ -1,0 +1,169 @@
+Imports System.Data.OleDb
+
+''' <summary>Form6, the question sheets of an action, through its own buttons and handlers.</summary>
+Public Class Schede
+    ''' <summary>Starts the program on a fresh evaluation (opened from Form8) holding action 1.</summary>
+    Private Sub Nuova()
+        Chiudi()
+        Dim file = Prepara()
+        ' The help icons load images\ from Application.StartupPath, here the test host's folder.
+        My.Computer.FileSystem.CopyDirectory(IO.Path.GetDirectoryName(GetType(Form6).Assembly.Location) & "/images", Application.StartupPath & "/images", True)
+        Dim cn As New OleDbConnection("Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & file)
+        cn.Open()
+        Dim cm As New OleDbCommand("Insert into 5(id,1) values(?,?)", cn)
+        cm.Parameters.AddWithValue("?", 1)
+        cm.Parameters.AddWithValue("?", "Imballaggio")
+        cm.ExecuteNonQuery()
+        cn.Close()
+        Rispondi(Function(f)
+                     If Not TypeOf f Is Form8 Then Return False
+                     f.BeginInvoke(Sub() CType(f, Form8).Button2.PerformClick())
+                     Return True
+                 End Function)
+        Rispondi(ScegliFile(file))
+        Forme.MDIParent1.Show()
+    End Sub
+
+    ''' <summary>Opens Form6 on action 1 as Form5 (sheet 6) and Form9 (methods 14 or 18) do.</summary>
+    Private Function Apri(ByVal scheda As Integer, ByVal metodi As Integer) As Form6
+        Forme.Form6 = Nothing
+        ciclochiuso = 0
+        formazioni = scheda
+        stosumetodi = metodi
+        Forme.Form6.MdiParent = Forme.MDIParent1
+        Forme.Form6.Show()
+        Return Forme.Form6
+    End Function
+
+    Private Function Conta(ByVal sql As String, ByVal ParamArray valori() As Object) As Integer
+        Dim cn As New OleDbConnection("Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & nomefera)
+        cn.Open()
+        Dim cm As New OleDbCommand(sql, cn)
+        For Each v In valori
+            cm.Parameters.AddWithValue("?", v)
+        Next
+        Conta = CInt(cm.ExecuteScalar())
+        cn.Close()
+    End Function
+
+    Private Sub Chiudi()
+        Forme.Form6 = Nothing
+        Forme.Form9 = Nothing
+        Forme.MDIParent1 = Nothing
+        Forme.Form8 = Nothing
+        stosumetodi = 0
+        ' The sheet builders open their language file twice and close one reader: the other holds
+        ' the file (Mono keeps Windows' sharing rules) until it is finalized.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+    End Sub
+
+    <Fact>
+    Public Sub AvantiSalvaLaSchedaCheSiRiapreUguale()
+        Esegui(Sub()
+                   Nuova()
+                   Dim f = Apri(6, 0)
+                   f.tb1(1).Text = "3"
+                   f.cb1(4).SelectedIndex = 2
+                   f.cp1(62).Checked = True
+                   f.Button1.PerformClick()
+                   Assert.Equal(7, formazioni)
+                   Assert.Equal("Fp7-13-1", f.cp1(131).Name)
+                   Assert.Equal(1, Conta("SELECT COUNT(*) FROM 6 WHERE id = ?", 1))
+                   f = Apri(6, 0)
+                   Assert.Equal("3", f.tb1(1).Text)
+                   Assert.Equal(2, f.cb1(4).SelectedIndex)
+                   Assert.True(f.cp1(62).Checked)
+                   Assert.False(f.cp1(71).Checked Or f.cp1(72).Checked)
+                   Chiudi()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub NoAlTrainoSpegneLeRighe14a25ESiRicorda()
+        Esegui(Sub()
+                   Nuova()
+                   Dim f = Apri(7, 0)
+                   f.cp1(141).Checked = True
+                   f.cp1(132).PerformClick()
+                   For r = 14 To 25
+                       Assert.False(f.pp1(r).Enabled)
+                   Next
+                   Assert.False(f.cp1(141).Checked)
+                   Assert.Equal(0, attiva(7, 13))
+                   Assert.Equal(1, Conta("SELECT COUNT(*) FROM attiva WHERE sender = ? AND ind = ?", "Fp7-13-2", "713"))
+                   f.Button1.PerformClick()
+                   f = Apri(7, 0)
+                   Assert.True(f.cp1(132).Checked)
+                   Assert.False(f.pp1(20).Enabled)
+                   Chiudi()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub OcraLaFrequenzaSeguelaForzaESiSalva()
+        Esegui(Sub()
+                   Nuova()
+                   Dim f = Apri(14, 1)
+                   Assert.True(f.Button2.Visible)
+                   f.cb1(6).SelectedIndex = 2
+                   f.cambiaval(f.cb1(6), EventArgs.Empty)
+                   Assert.Equal(5, f.cb1(7).Items.Count)
+                   Assert.Equal("1% " & generale(84), f.cb1(7).Items(2))
+                   f.ocb1(6).SelectedIndex = 4
+                   f.cambiaval(f.ocb1(6), EventArgs.Empty)
+                   Assert.Equal(generale(86), f.ocb1(7).Items(2))
+                   Assert.Equal("1% " & generale(84), f.cb1(7).Items(2))
+                   f.cb1(7).SelectedIndex = 3
+                   f.Button2.PerformClick()
+                   Assert.Equal(0, stosumetodi)
+                   f = Apri(14, 1)
+                   Assert.Equal(3, f.cb1(7).SelectedIndex)
+                   Assert.Equal(generale(86), f.ocb1(7).Items(2))
+                   Chiudi()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub IlLatoSinistroRipeteLeRisposteDelDestro()
+        Esegui(Sub()
+                   Nuova()
+                   Dim f = Apri(14, 1)
+                   f.cb1(1).SelectedIndex = 2
+                   f.cb1(6).SelectedIndex = 4
+                   f.cambiaval(f.cb1(6), EventArgs.Empty)
+                   f.cb1(7).SelectedIndex = 1
+                   f.cp1(173).Checked = True
+                   Rispondi(Function(m)
+                                If m.GetType().Name <> "MessageBoxForm" Then Return False
+                                m.Controls.OfType(Of Button)().First(Function(b) b.Text = "Yes").PerformClick()
+                                Return True
+                            End Function)
+                   f.TabControl1.SelectedTab = f.TabPage2
+                   Assert.Equal(2, f.ocb1(1).SelectedIndex)
+                   Assert.Equal(1, f.ocb1(7).SelectedIndex)
+                   Assert.Equal("1/3 " & generale(84), f.ocb1(7).Text)
+                   Assert.True(f.ocp1(173).Checked)
+                   Chiudi()
+               End Sub)
+    End Sub
+    <Fact>
+    Public Sub NioshUnSoloOperatoreSalvatoERiaperto()
+        Esegui(Sub()
+                   Nuova()
+                   Dim f = Apri(18, 1)
+                   f.cp1(11).PerformClick()
+                   f.cp1(21).PerformClick()
+                   Assert.True(f.cp1(32).Checked)
+                   Assert.Equal({True, False}, {f.tb1(4).Enabled, f.tb1(9).Enabled})
+                   f.tb1(4).Text = "12"
+                   f.cb1(8).SelectedIndex = 1
+                   f.Button1.PerformClick()
+                   Assert.True(f.IsDisposed)
+                   f = Apri(18, 1)
+                   Assert.Equal({"12", "145 cm"}, {f.tb1(4).Text, f.cb1(8).Text})
+                   Assert.Equal({True, False}, {f.cb1(8).Enabled, f.cb1(13).Enabled})
+                   Chiudi()
+               End Sub)
+    End Sub
+End Class
