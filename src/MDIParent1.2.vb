@@ -75,6 +75,7 @@ Partial Public Class MDIParent1
         SaveToolStripMenuItem.Text = generale(100)
         SaveAsToolStripMenuItem.Text = generale(101)
         ExitToolStripMenuItem.Text = generale(102)
+        OrdineAzioniToolStripMenuItem.Text = generale(104)
 
         AboutToolStripMenuItem.Text = generale(144)
         GuidaToolStripMenuItem.Text = generale(145)
@@ -351,6 +352,12 @@ Partial Public Class MDIParent1
 
     Private Sub OptionsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OptionsToolStripMenuItem.Click
         Exit Sub
+    End Sub
+
+    Private Sub OrdineAzioniToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OrdineAzioniToolStripMenuItem.Click
+        Form11.MdiParent = Me
+        Form11.Show()
+        Form11.Left = Panel1.Width + 50
     End Sub
 
     Private Sub TreeView1_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles TreeView1.NodeMouseDoubleClick

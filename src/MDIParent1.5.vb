@@ -455,6 +455,7 @@ Partial Public Class MDIParent1
         SaveToolStripMenuItem.Text = generale(100)
         SaveAsToolStripMenuItem.Text = generale(101)
         ExitToolStripMenuItem.Text = generale(102)
+        OrdineAzioniToolStripMenuItem.Text = generale(104)
         With Me
 
             Panel1.Visible = False
