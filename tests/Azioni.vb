@@ -13,16 +13,31 @@ Public Class Azioni
         End Try
     End Function
 
-    ''' <summary>Shows Form5 over a built main tree and adds one action per name.</summary>
+    ''' <summary>
+    ''' Opens the main window (Form8 closed), goes on from Form1 to Form5 with Avanti and adds one
+    ''' action per name there.
+    ''' </summary>
     Private Shared Sub Aggiungi(ByVal ParamArray nomi() As String)
-        Forme.MDIParent1.aggiorna()
-        Forme.Form5.Show()
+        Rispondi(Function(f)
+                     If f.Name <> "Form8" Then Return False
+                     f.Close()
+                     Return True
+                 End Function)
+        Forme.MDIParent1.Show()
+        Forme.Form1.Button2.PerformClick()
         For Each nome In nomi
             Dim campi = Forme.Form5.FlowLayoutPanel2.Controls
             campi(0).Text = nome
             campi(campi.Count - 1).Text = "Rossi"
             Forme.Form5.Button1.PerformClick()
         Next
+    End Sub
+
+    Private Shared Sub Chiudi()
+        Forme.Form11 = Nothing
+        Forme.Form5 = Nothing
+        Forme.Form1 = Nothing
+        Forme.MDIParent1 = Nothing
     End Sub
 
     Private Shared Sub Clic(ByVal f As Form, ByVal albero As TreeView, ByVal nodo As TreeNode)
@@ -43,7 +58,7 @@ Public Class Azioni
                        Assert.Equal({"Taglio", "Cucitura"}, azioni.Cast(Of TreeNode).Select(Function(n) n.Text))
                        Assert.Equal({"1", "2"}, Forme.Form5.TreeView1.Nodes.Cast(Of TreeNode).Select(Function(n) n.Name))
                    Finally
-                       Forme.Form5 = Nothing
+                       Chiudi()
                    End Try
                End Sub)
     End Sub
@@ -54,13 +69,14 @@ Public Class Azioni
                    Prepara()
                    Dim messaggi As New List(Of String)
                    Try
+                       Aggiungi()
                        Rispondi(ChiudiMessaggio(messaggi))
-                       Aggiungi("")
+                       Forme.Form5.Button1.PerformClick()
                        Assert.Single(messaggi)
                        Assert.Equal(0, CInt(Valore("SELECT COUNT(*) FROM 5")))
                        Assert.Empty(Forme.Form5.TreeView1.Nodes)
                    Finally
-                       Forme.Form5 = Nothing
+                       Chiudi()
                    End Try
                End Sub)
     End Sub
@@ -91,9 +107,9 @@ Public Class Azioni
                        Assert.Equal("cucitura", Valore("SELECT [1] FROM 6 WHERE id = 1"))
                        Assert.Equal("taglio", Valore("SELECT [1] FROM 23 WHERE id = 2"))
                        Assert.Equal("Cucitura", Forme.MDIParent1.TreeView1.Nodes(0).Nodes(1).Nodes(0).Text)
+                       Assert.Equal("Cucitura", Forme.Form5.TreeView1.Nodes(0).Text)
                    Finally
-                       Forme.Form11 = Nothing
-                       Forme.Form5 = Nothing
+                       Chiudi()
                    End Try
                End Sub)
     End Sub
