@@ -1,5 +1,3 @@
-Imports System.IO
-Imports System.Data.OleDb
 Partial Public Class Form6
     Inherits System.Windows.Forms.Form
 
@@ -83,7 +81,7 @@ Partial Public Class Form6
         Dim segni As String = ""
         Dim virgola As String = ""
         Dim scriviupdate As String = "UPDATE " & tabella & " SET "
-        Dim sr As New StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\f" & tabella & "-it.txt", System.Text.Encoding.UTF8)
+        Dim sr As New System.IO.StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\f" & tabella & "-it.txt", System.Text.Encoding.UTF8)
         Do
             linea = sr.ReadLine()
             If linea <> "" Then
@@ -111,9 +109,9 @@ Partial Public Class Form6
         sr.Close()
         razza = razza & "id) values(" & segni & "?)"
         scriviupdate = scriviupdate & " where id = ?"
-        Dim cn As New OleDbConnection("Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & nomefera)
-        Dim cm As New OleDbCommand(razza, cn)
-        Dim cm1 As New OleDbCommand(scriviupdate, cn)
+        Dim cn As New OleDb.OleDbConnection("Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & nomefera)
+        Dim cm As New OleDb.OleDbCommand(razza, cn)
+        Dim cm1 As New OleDb.OleDbCommand(scriviupdate, cn)
         For Each v As String In valori
             cm.Parameters.AddWithValue("?", v)
             cm1.Parameters.AddWithValue("?", v)

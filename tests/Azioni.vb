@@ -1,5 +1,3 @@
-Imports System.Data.OleDb
-Imports System.Reflection
 
 ''' <summary>Form5 adds actions to table 5 and the main tree; Form11 reorders them.</summary>
 Public Class Azioni

@@ -1,4 +1,3 @@
-Imports System.IO
 
 ''' <summary>The language picker Form13: on the first start and from Form8's Lingua button.</summary>
 Public Class PrimoAvvio

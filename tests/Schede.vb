@@ -1,4 +1,3 @@
-Imports System.Data.OleDb
 
 ''' <summary>Form6, the question sheets of an action, through its own buttons and handlers.</summary>
 Public Class Schede

@@ -1,4 +1,3 @@
-Imports System.Data.OleDb
 
 ''' <summary>
 ''' The evaluation file as the program opens it at start (Form8, open): the methods come from
