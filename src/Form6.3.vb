@@ -198,7 +198,7 @@ Partial Public Class Form6
                         pb(posizione).Size = New System.Drawing.Size(20, 20)
                         pb(posizione).Parent = pp1(posizione)
                         If sext(posizione) <> "0" Then
-                            pb(posizione).Load(Application.StartupPath & "\images\help.png")
+                            pb(posizione).Load(Application.StartupPath & "/images/help.png")
                             pb(posizione).Name = String.Format("p" & formazioni & "-{0}", posizione)
                             AddHandler pb(posizione).Click, AddressOf eventoesteso
                         End If
@@ -212,7 +212,7 @@ Partial Public Class Form6
                         lb1(posizione).Text = nomelinea.ToString
                         lb1(posizione).Name = String.Format("l-{0}", posizione)
                         lb1(posizione).AutoSize = False
-                        lb1(posizione).Width = 570
+                        lb1(posizione).Width = 550
                         lb1(posizione).Height = 60
                         AddHandler lb1(posizione).MouseHover, AddressOf evidenzia
                         tb1(posizione) = New TextBox()
@@ -239,7 +239,7 @@ Partial Public Class Form6
                         pb(posizione).Size = New System.Drawing.Size(20, 20)
                         pb(posizione).Parent = pp1(posizione)
                         If sext(posizione) <> "0" Then
-                            pb(posizione).Load(Application.StartupPath & "\images\help.png")
+                            pb(posizione).Load(Application.StartupPath & "/images/help.png")
                             pb(posizione).Name = String.Format("p" & formazioni & "-{0}", posizione)
                             AddHandler pb(posizione).Click, AddressOf eventoesteso
                         End If
@@ -251,7 +251,7 @@ Partial Public Class Form6
                         lb1(posizione).Text = nomelinea.ToString
                         lb1(posizione).Name = String.Format("l-{0}", posizione)
                         lb1(posizione).AutoSize = False
-                        lb1(posizione).Width = 570
+                        lb1(posizione).Width = 410
                         lb1(posizione).Height = 60
                         AddHandler lb1(posizione).MouseHover, AddressOf evidenzia
                         cb1(posizione) = New ComboBox()
@@ -462,7 +462,7 @@ Partial Public Class Form6
                         pb(posizione).Size = New System.Drawing.Size(20, 20)
                         pb(posizione).Parent = pp1(posizione)
                         If sext(posizione) <> "0" Then
-                            pb(posizione).Load(Application.StartupPath & "\images\help.png")
+                            pb(posizione).Load(Application.StartupPath & "/images/help.png")
                             pb(posizione).Name = String.Format("p" & formazioni & "-{0}", posizione)
                             AddHandler pb(posizione).Click, AddressOf eventoesteso
                         End If
@@ -500,10 +500,10 @@ Partial Public Class Form6
                                     ' so nothing is checked.
                                     If myreader2(posizione - 1).ToString = cp1(vart1).Name Then
                                         cp1(vart1).Checked = True
-                                        If formazioni = 18 Then
+                                        If formazioni = 18 And posizione = 1 Then
                                             ' Key 11 is position 1, choice 1. Storing it selects
-                                            ' the first length list for positions 8 and 13. Any
-                                            ' other stored choice selects the second.
+                                            ' the first length list for positions 8 and 13. The
+                                            ' other choice of position 1 selects the second.
                                             If vart1 = 11 Then
                                                 contat3 = 1
                                             Else

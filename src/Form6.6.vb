@@ -109,7 +109,7 @@ Partial Public Class Form6
                         pb(partenza).Size = New Size(20, 20)
                         pb(partenza).Parent = pp1(partenza)
                         If sext(partenza) <> "0" Then
-                            pb(partenza).Load(Application.StartupPath & "\images\help.png")
+                            pb(partenza).Load(Application.StartupPath & "/images/help.png")
                             pb(partenza).Name = String.Format("p" & formazioni & "-{0}", partenza)
                             AddHandler pb(partenza).Click, AddressOf eventoesteso
                         End If
@@ -148,7 +148,7 @@ Partial Public Class Form6
                         pb(partenza).Size = New Size(20, 20)
                         pb(partenza).Parent = pp1(partenza)
                         If sext(partenza) <> "0" Then
-                            pb(partenza).Load(Application.StartupPath & "\images\help.png")
+                            pb(partenza).Load(Application.StartupPath & "/images/help.png")
                             pb(partenza).Name = String.Format("p" & formazioni & "-{0}", partenza)
                             AddHandler pb(partenza).Click, AddressOf eventoesteso
                         End If
@@ -166,7 +166,7 @@ Partial Public Class Form6
                         cb1(partenza).Parent = pp1(partenza)
                         cb1(partenza).Margin = New Windows.Forms.Padding(3, 3, 3, 10)
                         cb1(partenza).Name = String.Format("Fp" & formazioni & "-{0}", partenza)
-                        cb1(partenza).Width = 680
+                        cb1(partenza).Width = 390
                         ' SelectionChangeCommitted fires only on a user choice, so setting
                         ' SelectedIndex from saved data below does not run these handlers.
                         AddHandler cb1(partenza).SelectionChangeCommitted, AddressOf attivadisattiva
@@ -231,7 +231,7 @@ Partial Public Class Form6
                         pb(partenza).Size = New Size(20, 20)
                         pb(partenza).Parent = pp1(partenza)
                         If sext(partenza) <> "0" Then
-                            pb(partenza).Load(Application.StartupPath & "\images\help.png")
+                            pb(partenza).Load(Application.StartupPath & "/images/help.png")
                             pb(partenza).Name = String.Format("p" & formazioni & "-{0}", partenza)
                             AddHandler pb(partenza).Click, AddressOf eventoesteso
                         End If
