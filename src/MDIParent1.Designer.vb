@@ -123,7 +123,7 @@ Partial Class MDIParent1
         '
         'ToolsMenu
         '
-        Me.ToolsMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OptionsToolStripMenuItem, Me.OrdineAzioniToolStripMenuItem})
+        Me.ToolsMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OptionsToolStripMenuItem, Me.OrdineAzioniToolStripMenuItem, Me.GuidaToolStripMenuItem1, Me.AboutToolStripMenuItem})
         Me.ToolsMenu.Name = "ToolsMenu"
         Me.ToolsMenu.Text = "&Strumenti"
         '
@@ -140,7 +140,6 @@ Partial Class MDIParent1
         '
         'GuidaToolStripMenuItem
         '
-        Me.GuidaToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GuidaToolStripMenuItem1, Me.AboutToolStripMenuItem})
         Me.GuidaToolStripMenuItem.Name = "GuidaToolStripMenuItem"
         Me.GuidaToolStripMenuItem.Text = "&Guida"
         '
@@ -193,7 +192,7 @@ Partial Class MDIParent1
         'Panel1
         '
         Me.Panel1.Controls.Add(Me.TreeView1)
-        Me.Panel1.Location = New System.Drawing.Point(0, 52)
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Left
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(250, 600)
         Me.Panel1.TabIndex = 8
