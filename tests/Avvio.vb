@@ -4,19 +4,12 @@ Public Class Avvio
     Public Sub LaFinestraPrincipaleSiApreNellaLinguaScelta()
         Esegui(Sub()
                    Dim file = Prepara()
-                   Rispondi(Function(f)
-                                If Not TypeOf f Is Form8 Then Return False
-                                f.BeginInvoke(Sub() CType(f, Form8).Button2.PerformClick())
-                                Return True
-                            End Function)
-                   Rispondi(ScegliFile(file))
                    Try
+                       Avvia(file)
                        Dim m = Forme.MDIParent1
-                       m.Show()
                        Dim testi = IO.File.ReadAllLines(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "/Lingua/it/it-gen.txt")
                        Assert.Equal({testi(0), testi(1), testi(95), testi(96), testi(98), testi(101)},
                                     {m.FileMenu.Text, m.StampaToolStripMenuItem.Text, m.StampaValutazioneToolStripMenuItem.Text, m.ToolsMenu.Text, m.OpenToolStripMenuItem.Text, m.ExitToolStripMenuItem.Text})
-                       Assert.Equal(file, nomefera)
                        Dim radice = m.TreeView1.Nodes(0)
                        Assert.Equal({"Dati generali", "Azioni", "Metodi"}, radice.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
                        Assert.Equal("3-5", radice.Nodes(1).Name)

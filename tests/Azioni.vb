@@ -1,16 +1,6 @@
 
 ''' <summary>Form5 adds actions to table 5 and the main tree; Form11 reorders them.</summary>
 Public Class Azioni
-    Private Shared Function Valore(ByVal sql As String) As Object
-        Dim conn As New OleDbConnection("Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & nomefera)
-        conn.Open()
-        Try
-            Return New OleDbCommand(sql, conn).ExecuteScalar()
-        Finally
-            conn.Close()
-        End Try
-    End Function
-
     ''' <summary>
     ''' Opens the main window (Form8 closed), goes on from Form1 to Form5 with Avanti and adds one
     ''' action per name there.
@@ -49,9 +39,9 @@ Public Class Azioni
                    Prepara()
                    Try
                        Aggiungi("Taglio", "Cucitura")
-                       Assert.Equal("Taglio", Valore("SELECT [1] FROM 5 WHERE id = 1"))
-                       Assert.Equal("Cucitura", Valore("SELECT [1] FROM 5 WHERE id = 2"))
-                       Assert.Equal("Rossi", Valore("SELECT [5] FROM 5 WHERE id = 2"))
+                       Assert.Equal("Taglio", Comando("SELECT [1] FROM 5 WHERE id = 1").ExecuteScalar())
+                       Assert.Equal("Cucitura", Comando("SELECT [1] FROM 5 WHERE id = 2").ExecuteScalar())
+                       Assert.Equal("Rossi", Comando("SELECT [5] FROM 5 WHERE id = 2").ExecuteScalar())
                        Dim azioni = Forme.MDIParent1.TreeView1.Nodes(0).Nodes(1).Nodes
                        Assert.Equal({"Taglio", "Cucitura"}, azioni.Cast(Of TreeNode).Select(Function(n) n.Text))
                        Assert.Equal({"1", "2"}, Forme.Form5.TreeView1.Nodes.Cast(Of TreeNode).Select(Function(n) n.Name))
@@ -71,7 +61,7 @@ Public Class Azioni
                        Rispondi(ChiudiMessaggio(messaggi))
                        Forme.Form5.Button1.PerformClick()
                        Assert.Single(messaggi)
-                       Assert.Equal(0, CInt(Valore("SELECT COUNT(*) FROM 5")))
+                       Assert.Equal(0, CInt(Comando("SELECT COUNT(*) FROM 5").ExecuteScalar()))
                        Assert.Empty(Forme.Form5.TreeView1.Nodes)
                    Finally
                        Chiudi()
@@ -85,25 +75,18 @@ Public Class Azioni
                    Prepara()
                    Try
                        Aggiungi("Taglio", "Cucitura")
-                       Dim conn As New OleDbConnection("Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & nomefera)
-                       conn.Open()
                        For Each t In {6, 23}
-                           For Each riga In {New Object() {"taglio", 1}, New Object() {"cucitura", 2}}
-                               Dim cmd As New OleDbCommand("Insert into " & t & "(1,id) values(?,?)", conn)
-                               cmd.Parameters.AddWithValue("?", riga(0))
-                               cmd.Parameters.AddWithValue("?", riga(1))
-                               cmd.ExecuteNonQuery()
-                           Next
+                           Comando("Insert into " & t & "(1,id) values(?,?)", "taglio", 1).ExecuteNonQuery()
+                           Comando("Insert into " & t & "(1,id) values(?,?)", "cucitura", 2).ExecuteNonQuery()
                        Next
-                       conn.Close()
                        Forme.MDIParent1.OrdineAzioniToolStripMenuItem.PerformClick()
                        Dim f = Forme.Form11
                        Clic(f, f.TreeView1, f.TreeView1.Nodes("1"))
                        f.Button2.PerformClick()
-                       Assert.Equal("Cucitura", Valore("SELECT [1] FROM 5 WHERE id = 1"))
-                       Assert.Equal("Taglio", Valore("SELECT [1] FROM 5 WHERE id = 2"))
-                       Assert.Equal("cucitura", Valore("SELECT [1] FROM 6 WHERE id = 1"))
-                       Assert.Equal("taglio", Valore("SELECT [1] FROM 23 WHERE id = 2"))
+                       Assert.Equal("Cucitura", Comando("SELECT [1] FROM 5 WHERE id = 1").ExecuteScalar())
+                       Assert.Equal("Taglio", Comando("SELECT [1] FROM 5 WHERE id = 2").ExecuteScalar())
+                       Assert.Equal("cucitura", Comando("SELECT [1] FROM 6 WHERE id = 1").ExecuteScalar())
+                       Assert.Equal("taglio", Comando("SELECT [1] FROM 23 WHERE id = 2").ExecuteScalar())
                        Assert.Equal("Cucitura", Forme.MDIParent1.TreeView1.Nodes(0).Nodes(1).Nodes(0).Text)
                        Assert.Equal("Cucitura", Forme.Form5.TreeView1.Nodes(0).Text)
                    Finally

@@ -99,4 +99,26 @@ Public Module Prova
         IO.File.Copy(qui & "/db1.mdb", nomefera, True)
         Return nomefera
     End Function
+
+    ''' <summary>A command on the evaluation nomefera with its "?" values, on an open connection.</summary>
+    Public Function Comando(ByVal sql As String, ByVal ParamArray valori() As Object) As OleDbCommand
+        Dim cn As New OleDbConnection("Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & nomefera)
+        cn.Open()
+        Comando = New OleDbCommand(sql, cn)
+        For Each v In valori
+            Comando.Parameters.AddWithValue("?", v)
+        Next
+    End Function
+
+    ''' <summary>Starts the program and opens file from Form8 ("Apri valutazione esistente").</summary>
+    Public Sub Avvia(ByVal file As String)
+        Rispondi(Function(f)
+                     If Not TypeOf f Is Form8 Then Return False
+                     f.BeginInvoke(Sub() CType(f, Form8).Button2.PerformClick())
+                     Return True
+                 End Function)
+        Rispondi(ScegliFile(file))
+        Forme.MDIParent1.Show()
+        Assert.Equal(file, nomefera)
+    End Sub
 End Module

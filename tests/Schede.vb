@@ -7,20 +7,8 @@ Public Class Schede
         Dim file = Prepara()
         ' The help icons load images\ from Application.StartupPath, here the test host's folder.
         My.Computer.FileSystem.CopyDirectory(IO.Path.GetDirectoryName(GetType(Form6).Assembly.Location) & "/images", Application.StartupPath & "/images", True)
-        Dim cn As New OleDbConnection("Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & file)
-        cn.Open()
-        Dim cm As New OleDbCommand("Insert into 5(id,1) values(?,?)", cn)
-        cm.Parameters.AddWithValue("?", 1)
-        cm.Parameters.AddWithValue("?", "Imballaggio")
-        cm.ExecuteNonQuery()
-        cn.Close()
-        Rispondi(Function(f)
-                     If Not TypeOf f Is Form8 Then Return False
-                     f.BeginInvoke(Sub() CType(f, Form8).Button2.PerformClick())
-                     Return True
-                 End Function)
-        Rispondi(ScegliFile(file))
-        Forme.MDIParent1.Show()
+        Comando("Insert into 5(id,1) values(?,?)", 1, "Imballaggio").ExecuteNonQuery()
+        Avvia(file)
     End Sub
 
     ''' <summary>Opens Form6 on action 1 as Form5 (sheet 6) and Form9 (methods 14 or 18) do.</summary>
@@ -32,17 +20,6 @@ Public Class Schede
         Forme.Form6.MdiParent = Forme.MDIParent1
         Forme.Form6.Show()
         Return Forme.Form6
-    End Function
-
-    Private Function Conta(ByVal sql As String, ByVal ParamArray valori() As Object) As Integer
-        Dim cn As New OleDbConnection("Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & nomefera)
-        cn.Open()
-        Dim cm As New OleDbCommand(sql, cn)
-        For Each v In valori
-            cm.Parameters.AddWithValue("?", v)
-        Next
-        Conta = CInt(cm.ExecuteScalar())
-        cn.Close()
     End Function
 
     Private Sub Chiudi()
@@ -68,7 +45,7 @@ Public Class Schede
                    f.Button1.PerformClick()
                    Assert.Equal(7, formazioni)
                    Assert.Equal("Fp7-13-1", f.cp1(131).Name)
-                   Assert.Equal(1, Conta("SELECT COUNT(*) FROM 6 WHERE id = ?", 1))
+                   Assert.Equal(1, CInt(Comando("SELECT COUNT(*) FROM 6 WHERE id = ?", 1).ExecuteScalar()))
                    f = Apri(6, 0)
                    Assert.Equal("3", f.tb1(1).Text)
                    Assert.Equal(2, f.cb1(4).SelectedIndex)
@@ -90,7 +67,7 @@ Public Class Schede
                    Next
                    Assert.False(f.cp1(141).Checked)
                    Assert.Equal(0, attiva(7, 13))
-                   Assert.Equal(1, Conta("SELECT COUNT(*) FROM attiva WHERE sender = ? AND ind = ?", "Fp7-13-2", "713"))
+                   Assert.Equal(1, CInt(Comando("SELECT COUNT(*) FROM attiva WHERE sender = ? AND ind = ?", "Fp7-13-2", "713").ExecuteScalar()))
                    f.Button1.PerformClick()
                    f = Apri(7, 0)
                    Assert.True(f.cp1(132).Checked)

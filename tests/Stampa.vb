@@ -1,11 +1,7 @@
 ''' <summary>Stampa valutazione: the report of an evaluation, written as a PDF where the user says.</summary>
 Public Class Stampa
-    Private Shared Sub Inserisci(ByVal cn As System.Data.OleDb.OleDbConnection, ByVal tabella As String, ByVal colonne As String, ByVal valori As IEnumerable(Of Object))
-        Dim comando As New System.Data.OleDb.OleDbCommand("Insert into " & tabella & "(" & colonne & ") values(" & String.Join(",", valori.Select(Function(v) "?")) & ")", cn)
-        For Each v In valori
-            comando.Parameters.AddWithValue("?", v)
-        Next
-        comando.ExecuteNonQuery()
+    Private Shared Sub Inserisci(ByVal tabella As String, ByVal colonne As String, ByVal valori As IEnumerable(Of Object))
+        Comando("Insert into " & tabella & "(" & colonne & ") values(" & String.Join(",", valori.Select(Function(v) "?")) & ")", valori.ToArray()).ExecuteNonQuery()
     End Sub
 
     ''' <summary>A line of text as the PDF's content stream holds it.</summary>
@@ -19,14 +15,13 @@ Public Class Stampa
         Dim attese As New List(Of String)
         Dim messaggi As New List(Of String)
         Esegui(Sub()
-                   Dim cn As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & Prepara())
-                   cn.Open()
-                   Inserisci(cn, "1", "1,2,3,4,5,6,7", {"Uffici 2024", "Officina Rossi", "Via Po 1", "Amministrazione", "3/5/2024", "Carla Verdi", "Nessuna"})
+                   Prepara()
+                   Inserisci("1", "1,2,3,4,5,6,7", {"Uffici 2024", "Officina Rossi", "Via Po 1", "Amministrazione", "3/5/2024", "Carla Verdi", "Nessuna"})
                    attese.AddRange({Riga(generale(136)), Riga(generale(137)), ": Officina Rossi)", ": Carla Verdi)", Riga(generale(8)), Riga(generale(13))})
                    ' Sheet 6 of each action answers every position by its type, as Form6 saves it.
                    Dim righe = IO.File.ReadAllLines(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "/Lingua/it/f6-it.txt").Skip(1)
                    For id As Integer = 1 To 2
-                       Inserisci(cn, "5", "id,1,2,3,4,5", {id, "Azione " & id, "Descrizione " & id, "", "Mario", "Bianchi"})
+                       Inserisci("5", "id,1,2,3,4,5", {id, "Azione " & id, "Descrizione " & id, "", "Mario", "Bianchi"})
                        attese.Add(Riga(generale(10) & ": Azione " & id))
                        Dim valori As New List(Of Object)
                        For Each r In righe
@@ -38,9 +33,8 @@ Public Class Stampa
                        Next
                        Dim colonne = String.Join(",", Enumerable.Range(1, valori.Count)) & ",id"
                        valori.Add(id)
-                       Inserisci(cn, "6", colonne, valori)
+                       Inserisci("6", colonne, valori)
                    Next
-                   cn.Close()
                    Rispondi(ScegliFile(pdf))
                    Rispondi(ChiudiMessaggio(messaggi))
                    Forme.MDIParent1.PrintToolStripButton.PerformClick()

@@ -5,28 +5,6 @@
 ''' </summary>
 Public Class Valutazione
 
-    Private Shared Function Comando(ByVal sql As String, ByVal ParamArray valori() As Object) As OleDbCommand
-        Dim cn As New OleDbConnection("Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & nomefera)
-        cn.Open()
-        Dim cm As New OleDbCommand(sql, cn)
-        For Each v In valori
-            cm.Parameters.AddWithValue("?", v)
-        Next
-        Return cm
-    End Function
-
-    ''' <summary>Starts the program and opens file from Form8.</summary>
-    Private Shared Sub Avvia(ByVal file As String)
-        Rispondi(Function(f)
-                     If Not TypeOf f Is Form8 Then Return False
-                     f.BeginInvoke(Sub() CType(f, Form8).Button2.PerformClick())
-                     Return True
-                 End Function)
-        Rispondi(ScegliFile(file))
-        Forme.MDIParent1.Show()
-        Assert.Equal(file, nomefera)
-    End Sub
-
     Private Shared Sub Chiudi()
         Forme.MDIParent1 = Nothing
         Forme.Form8 = Nothing
