@@ -15,8 +15,7 @@ Public Class Avvio
                        Assert.Equal("3-5", radice.Nodes(1).Name)
                        Assert.True(Forme.Form1.Visible)
                    Finally
-                       Forme.MDIParent1 = Nothing
-                       Forme.Form8 = Nothing
+                       Chiudi()
                    End Try
                End Sub)
     End Sub

@@ -21,13 +21,6 @@ Public Class Azioni
         Next
     End Sub
 
-    Private Shared Sub Chiudi()
-        Forme.Form11 = Nothing
-        Forme.Form5 = Nothing
-        Forme.Form1 = Nothing
-        Forme.MDIParent1 = Nothing
-    End Sub
-
     Private Shared Sub Clic(ByVal f As Form, ByVal albero As TreeView, ByVal nodo As TreeNode)
         f.GetType().GetMethod("TreeView1_NodeMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance) _
             .Invoke(f, {albero, New TreeNodeMouseClickEventArgs(nodo, MouseButtons.Left, 1, 0, 0)})

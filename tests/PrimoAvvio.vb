@@ -28,7 +28,7 @@ Public Class PrimoAvvio
                        Assert.Equal(1, Forme.MDIParent1.TreeView1.Nodes.Count)
                        Assert.Equal(3, Forme.MDIParent1.TreeView1.Nodes(0).Nodes.Count)
                    Finally
-                       Forme.MDIParent1 = Nothing
+                       Chiudi()
                    End Try
                End Sub)
     End Sub
@@ -68,7 +68,7 @@ Public Class PrimoAvvio
                        Assert.Equal(3, Forme.MDIParent1.TreeView1.Nodes(0).Nodes.Count)
                        Assert.Equal("Attività", Forme.MDIParent1.TreeView1.Nodes(0).Nodes(1).Text)
                    Finally
-                       Forme.MDIParent1 = Nothing
+                       Chiudi()
                        Directory.Delete(zz, True)
                    End Try
                End Sub)

@@ -121,4 +121,23 @@ Public Module Prova
         Forme.MDIParent1.Show()
         Assert.Equal(file, nomefera)
     End Sub
+
+    ''' <summary>
+    ''' Disposes the program's forms, so that the next test opens new ones, and leaves the
+    ''' methods mode.
+    ''' </summary>
+    Public Sub Chiudi()
+        Forme.Form11 = Nothing
+        Forme.Form9 = Nothing
+        Forme.Form6 = Nothing
+        Forme.Form5 = Nothing
+        Forme.Form1 = Nothing
+        Forme.MDIParent1 = Nothing
+        Forme.Form8 = Nothing
+        stosumetodi = 0
+        ' The sheet builders open their language file twice and close one reader: the other holds
+        ' the file (Mono keeps Windows' sharing rules) until it is finalized.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+    End Sub
 End Module

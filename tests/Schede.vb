@@ -22,18 +22,6 @@ Public Class Schede
         Return Forme.Form6
     End Function
 
-    Private Sub Chiudi()
-        Forme.Form6 = Nothing
-        Forme.Form9 = Nothing
-        Forme.MDIParent1 = Nothing
-        Forme.Form8 = Nothing
-        stosumetodi = 0
-        ' The sheet builders open their language file twice and close one reader: the other holds
-        ' the file (Mono keeps Windows' sharing rules) until it is finalized.
-        GC.Collect()
-        GC.WaitForPendingFinalizers()
-    End Sub
-
     <Fact>
     Public Sub AvantiSalvaLaSchedaCheSiRiapreUguale()
         Esegui(Sub()

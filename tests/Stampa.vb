@@ -38,6 +38,7 @@ Public Class Stampa
                    Rispondi(ScegliFile(pdf))
                    Rispondi(ChiudiMessaggio(messaggi))
                    Forme.MDIParent1.PrintToolStripButton.PerformClick()
+                   Chiudi()
                End Sub)
         Dim testo = IO.File.ReadAllText(pdf, Text.Encoding.GetEncoding(28591))
         IO.File.Delete(pdf)
@@ -63,6 +64,7 @@ Public Class Stampa
                             End Function)
                    Rispondi(ChiudiMessaggio(messaggi))
                    Forme.MDIParent1.PrintToolStripButton.PerformClick()
+                   Chiudi()
                End Sub)
         Assert.Empty(messaggi)
     End Sub

@@ -5,11 +5,6 @@
 ''' </summary>
 Public Class Valutazione
 
-    Private Shared Sub Chiudi()
-        Forme.MDIParent1 = Nothing
-        Forme.Form8 = Nothing
-    End Sub
-
     <Fact>
     Public Sub AprireUnaValutazioneAttivaIMetodiScelti()
         Esegui(Sub()
