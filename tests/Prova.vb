@@ -82,7 +82,7 @@ Public Module Prova
     End Property
 
     ''' <summary>
-    ''' Installs the shipped language files where the program reads them, with "it" chosen unless
+    ''' Installs the shipped language files where the program reads them (and the help icons), with "it" chosen unless
     ''' scelta is False, loads generale, clears the session (azzera) and returns a fresh evaluation
     ''' copied from db1.mdb as nomefera.
     ''' </summary>
@@ -90,6 +90,9 @@ Public Module Prova
         Dim qui = IO.Path.GetDirectoryName(GetType(MDIParent1).Assembly.Location)
         Dim lingua = My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "/Lingua"
         My.Computer.FileSystem.CopyDirectory(qui & "/Lingua", lingua, True)
+        ' The help icons load images\ from Application.StartupPath, here the test host's folder;
+        ' once copied, they stay (an open sheet holds them).
+        If Not IO.Directory.Exists(Application.StartupPath & "/images") Then My.Computer.FileSystem.CopyDirectory(qui & "/images", Application.StartupPath & "/images")
         IO.File.Delete(lingua & "/setuplingue.txt")
         If scelta Then IO.File.WriteAllText(lingua & "/setuplingue.txt", "it")
         variabilelingua = "it"

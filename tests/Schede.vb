@@ -5,8 +5,6 @@ Public Class Schede
     Private Sub Nuova()
         Chiudi()
         Dim file = Prepara()
-        ' The help icons load images\ from Application.StartupPath, here the test host's folder.
-        My.Computer.FileSystem.CopyDirectory(IO.Path.GetDirectoryName(GetType(Form6).Assembly.Location) & "/images", Application.StartupPath & "/images", True)
         Comando("Insert into 5(id,1) values(?,?)", 1, "Imballaggio").ExecuteNonQuery()
         Avvia(file)
     End Sub

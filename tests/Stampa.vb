@@ -15,11 +15,12 @@ Public Class Stampa
         Dim attese As New List(Of String)
         Dim messaggi As New List(Of String)
         Esegui(Sub()
-                   Prepara()
+                   Dim file = Prepara()
                    Inserisci("1", "1,2,3,4,5,6,7", {"Uffici 2024", "Officina Rossi", "Via Po 1", "Amministrazione", "3/5/2024", "Carla Verdi", "Nessuna"})
                    attese.AddRange({Riga(generale(136)), Riga(generale(137)), ": Officina Rossi)", ": Carla Verdi)", Riga(generale(8)), Riga(generale(13))})
                    ' Sheet 6 of each action answers every position by its type, as Form6 saves it.
-                   Dim righe = IO.File.ReadAllLines(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "/Lingua/it/f6-it.txt").Skip(1)
+                   Dim lingua = My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "/Lingua/it/"
+                   Dim righe = IO.File.ReadAllLines(lingua & "f6-it.txt").Skip(1)
                    For id As Integer = 1 To 2
                        Inserisci("5", "id,1,2,3,4,5", {id, "Azione " & id, "Descrizione " & id, "", "Mario", "Bianchi"})
                        attese.Add(Riga(generale(10) & ": Azione " & id))
@@ -35,10 +36,24 @@ Public Class Stampa
                        valori.Add(id)
                        Inserisci("6", colonne, valori)
                    Next
+                   ' Action 1's OCRA pages and NIOSH sheet, saved with Form6's own Salva.
+                   Avvia(file)
+                   For Each scheda In {14, 18}
+                       ciclochiuso = 0
+                       formazioni = scheda
+                       stosumetodi = 1
+                       Forme.Form6.MdiParent = Forme.MDIParent1
+                       Forme.Form6.Show()
+                       If scheda = 14 Then Forme.Form6.Button2.PerformClick() Else Forme.Form6.Button1.PerformClick()
+                   Next
+                   attese.Add(Riga(IO.File.ReadAllLines(lingua & "f18-it.txt")(0).Split(";"c)(1) & " Azione 1"))
                    Rispondi(ScegliFile(pdf))
                    Rispondi(ChiudiMessaggio(messaggi))
-                   Forme.MDIParent1.PrintToolStripButton.PerformClick()
-                   Chiudi()
+                   Try
+                       Forme.MDIParent1.PrintToolStripButton.PerformClick()
+                   Finally
+                       Chiudi()
+                   End Try
                End Sub)
         Dim testo = IO.File.ReadAllText(pdf, Text.Encoding.GetEncoding(28591))
         IO.File.Delete(pdf)
