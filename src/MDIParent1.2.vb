@@ -338,8 +338,8 @@ Partial Public Class MDIParent1
                 Form5.Show()
                 Form5.Left = Panel1.Width + 50
                 ' ciclochiuso and mostra7 are set before cicloa runs, because Form5 reads them as
-                ' globals.
-                ciclochiuso = CDbl(avvam(0)) - 71
+                ' globals. An action's key is "7" & id & "-azione": ciclochiuso is that id less one.
+                ciclochiuso = CDbl(Mid(avvam(0), 2)) - 1
                 mostra7 = 1
 
                 Form5.cicloa()

@@ -63,6 +63,23 @@ Public Class Azioni
     End Sub
 
     <Fact>
+    Public Sub IlClicSullaDecimaAzioneNellAlberoApreLaSuaScheda()
+        Esegui(Sub()
+                   Prepara()
+                   Try
+                       Aggiungi(Enumerable.Range(1, 10).Select(Function(i) "Azione " & i).ToArray())
+                       Dim m = Forme.MDIParent1
+                       For Each i In {10, 2}
+                           Clic(m, m.TreeView1, m.TreeView1.Nodes(0).Nodes(1).Nodes(i - 1))
+                           Assert.EndsWith(" - Azione " & i, Forme.Form6.Text)
+                       Next
+                   Finally
+                       Chiudi()
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Form11SpostaGiuScambiaLeAzioni()
         Esegui(Sub()
                    Prepara()
