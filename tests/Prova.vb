@@ -82,9 +82,9 @@ Public Module Prova
     End Property
 
     ''' <summary>
-    ''' Installs the shipped language files where the program reads them (and the help icons), with "it" chosen unless
-    ''' scelta is False, loads generale, clears the session (azzera) and returns a fresh evaluation
-    ''' copied from db1.mdb as nomefera.
+    ''' Installs the shipped language files where the program reads them, and the help icons, with
+    ''' "it" chosen unless scelta is False, loads generale, clears the session (azzera) and returns a
+    ''' fresh evaluation copied from db1.mdb as nomefera.
     ''' </summary>
     Public Function Prepara(Optional ByVal scelta As Boolean = True) As String
         Dim qui = IO.Path.GetDirectoryName(GetType(MDIParent1).Assembly.Location)
@@ -124,6 +124,17 @@ Public Module Prova
         Forme.MDIParent1.Show()
         Assert.Equal(file, nomefera)
     End Sub
+
+    ''' <summary>Opens Form6 on action 1 as Form5 (sheet 6) and Form9 (methods 14 or 18) do.</summary>
+    Public Function Apri(ByVal scheda As Integer, ByVal metodi As Integer) As Form6
+        Forme.Form6 = Nothing
+        ciclochiuso = 0
+        formazioni = scheda
+        stosumetodi = metodi
+        Forme.Form6.MdiParent = Forme.MDIParent1
+        Forme.Form6.Show()
+        Return Forme.Form6
+    End Function
 
     ''' <summary>
     ''' Disposes the program's forms, so that the next test opens new ones, and leaves the

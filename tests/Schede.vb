@@ -9,17 +9,6 @@ Public Class Schede
         Avvia(file)
     End Sub
 
-    ''' <summary>Opens Form6 on action 1 as Form5 (sheet 6) and Form9 (methods 14 or 18) do.</summary>
-    Private Function Apri(ByVal scheda As Integer, ByVal metodi As Integer) As Form6
-        Forme.Form6 = Nothing
-        ciclochiuso = 0
-        formazioni = scheda
-        stosumetodi = metodi
-        Forme.Form6.MdiParent = Forme.MDIParent1
-        Forme.Form6.Show()
-        Return Forme.Form6
-    End Function
-
     <Fact>
     Public Sub AvantiSalvaLaSchedaCheSiRiapreUguale()
         Esegui(Sub()

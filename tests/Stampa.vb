@@ -38,14 +38,8 @@ Public Class Stampa
                    Next
                    ' Action 1's OCRA pages and NIOSH sheet, saved with Form6's own Salva.
                    Avvia(file)
-                   For Each scheda In {14, 18}
-                       ciclochiuso = 0
-                       formazioni = scheda
-                       stosumetodi = 1
-                       Forme.Form6.MdiParent = Forme.MDIParent1
-                       Forme.Form6.Show()
-                       If scheda = 14 Then Forme.Form6.Button2.PerformClick() Else Forme.Form6.Button1.PerformClick()
-                   Next
+                   Apri(14, 1).Button2.PerformClick()
+                   Apri(18, 1).Button1.PerformClick()
                    attese.Add(Riga(IO.File.ReadAllLines(lingua & "f18-it.txt")(0).Split(";"c)(1) & " Azione 1"))
                    Rispondi(ScegliFile(pdf))
                    Rispondi(ChiudiMessaggio(messaggi))
