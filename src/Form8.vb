@@ -196,7 +196,10 @@ Public Class Form8
 
                 End If
             End While
+            n.Close()
         End While
+        m2.Close()
+        m22.Close()
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click

@@ -17,8 +17,8 @@ Partial Public Class MDIParent1
         ciao = ""
         nomea = ""
         contarisposte = 0
-        attiva(100, 100) = 0
-        attiva1(100, 100, 100) = 0
+        Array.Clear(attiva, 0, attiva.Length)
+        Array.Clear(attiva1, 0, attiva1.Length)
         ncontrolli1 = 0
         ncontrolli2 = 0
         ncontrolli3 = 0
@@ -47,6 +47,9 @@ Partial Public Class MDIParent1
             azorg(i) = 0
             contaazorg(i) = 0
             ocrasi(i) = 0
+            sindexsi(i) = 0
+            halsi(i) = 0
+            rulasi(i) = 0
             nioshattivo(i) = 0
             lmattivo(i) = 0
         Next
@@ -312,8 +315,11 @@ Partial Public Class MDIParent1
                 End If
 
             End While
+            attivaattiva.Close()
             '**************************************************************************
         End While
+        pc1.Close()
+        d1.Close()
         '**********************************************************************************
     End Sub
 End Class

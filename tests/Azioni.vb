@@ -1,26 +1,6 @@
 
 ''' <summary>Form5 adds actions to table 5 and the main tree; Form11 reorders them.</summary>
 Public Class Azioni
-    ''' <summary>
-    ''' Opens the main window (Form8 closed), goes on from Form1 to Form5 with Avanti and adds one
-    ''' action per name there.
-    ''' </summary>
-    Private Shared Sub Aggiungi(ByVal ParamArray nomi() As String)
-        Rispondi(Function(f)
-                     If f.Name <> "Form8" Then Return False
-                     f.Close()
-                     Return True
-                 End Function)
-        Forme.MDIParent1.Show()
-        Forme.Form1.Button2.PerformClick()
-        For Each nome In nomi
-            Dim campi = Forme.Form5.FlowLayoutPanel2.Controls
-            campi(0).Text = nome
-            campi(campi.Count - 1).Text = "Rossi"
-            Forme.Form5.Button1.PerformClick()
-        Next
-    End Sub
-
     Private Shared Sub Clic(ByVal f As Form, ByVal albero As TreeView, ByVal nodo As TreeNode)
         f.GetType().GetMethod("TreeView1_NodeMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance) _
             .Invoke(f, {albero, New TreeNodeMouseClickEventArgs(nodo, MouseButtons.Left, 1, 0, 0)})

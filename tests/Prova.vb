@@ -125,6 +125,31 @@ Public Module Prova
         Assert.Equal(file, nomefera)
     End Sub
 
+    ''' <summary>The installed language file nome of "it".</summary>
+    Public Function FileLingua(ByVal nome As String) As String
+        Return My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "/Lingua/it/" & nome
+    End Function
+
+    ''' <summary>
+    ''' Opens the main window (Form8 closed), goes on from Form1 to Form5 with Avanti and adds one
+    ''' action per name there.
+    ''' </summary>
+    Public Sub Aggiungi(ByVal ParamArray nomi() As String)
+        Rispondi(Function(f)
+                     If f.Name <> "Form8" Then Return False
+                     f.Close()
+                     Return True
+                 End Function)
+        Forme.MDIParent1.Show()
+        Forme.Form1.Button2.PerformClick()
+        For Each nome In nomi
+            Dim campi = Forme.Form5.FlowLayoutPanel2.Controls
+            campi(0).Text = nome
+            campi(campi.Count - 1).Text = "Rossi"
+            Forme.Form5.Button1.PerformClick()
+        Next
+    End Sub
+
     ''' <summary>Opens Form6 on action 1 as Form5 (sheet 6) and Form9 (methods 14 or 18) do.</summary>
     Public Function Apri(ByVal scheda As Integer, ByVal metodi As Integer) As Form6
         Forme.Form6 = Nothing

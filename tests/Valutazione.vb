@@ -6,10 +6,13 @@
 Public Class Valutazione
 
     <Fact>
-    Public Sub AprireUnaValutazioneAttivaIMetodiScelti()
+    Public Sub AprireUnaValutazioneAttivaIMetodiSceltiEUnAltraLiAzzera()
         Esegui(Sub()
                    Dim file = Prepara()
-                   Comando("Insert into 5(id,1) values(?,?)", 1, "Taglio").ExecuteNonQuery()
+                   Aggiungi("Taglio", "Cucitura")
+                   Chiudi()
+                   Dim senza = IO.Path.GetTempFileName()
+                   IO.File.Copy(file, senza, True)
                    Dim scelta = "Insert into attiva (sender,cicloc,selezione,ind) values(?,?,?,?)"
                    Comando(scelta, "Fp9-12-1", "2", "-", "912").ExecuteNonQuery()
                    Comando(scelta, "Fp8-2-1", "3", "-", "82").ExecuteNonQuery()
@@ -17,6 +20,11 @@ Public Class Valutazione
                    Assert.Equal("Taglio", Forme.MDIParent1.TreeView1.Nodes(0).Nodes(1).Nodes(0).Text)
                    Assert.Equal({1, 1, 0}, {nioshattivo(2), attiva(9, 12), ocrasi(2)})
                    Assert.Equal({1, 1, 1, 0}, {ocrasi(3), rulasi(3), attiva(8, 2), nioshattivo(3)})
+                   ' File > Open of an evaluation with the same actions and no methods clears them.
+                   Rispondi(ScegliFile(senza))
+                   Forme.MDIParent1.OpenToolStripMenuItem.PerformClick()
+                   Assert.Equal(senza, nomefera)
+                   Assert.Equal({0, 0, 0, 0, 0, 0}, {nioshattivo(2), attiva(9, 12), ocrasi(3), rulasi(3), halsi(3), attiva(8, 2)})
                    Chiudi()
                End Sub)
     End Sub

@@ -13,6 +13,8 @@ Namespace System.Data.OleDb
         Friend Sqlite As SqliteConnection
         ' Counts the Opens, so that a reader knows its connection was closed since it was made.
         Friend Aperture As Integer
+        ' The last reader made on this connection: as with JET, no other command runs while it is open.
+        Friend Lettore As OleDbDataReader
 
         Public Sub New(ByVal connectionString As String)
             For Each parte As String In connectionString.Split(";"c)
@@ -75,6 +77,7 @@ Namespace System.Data.OleDb
 
         Private Function Comando() As SqliteCommand
             If connessione Is Nothing OrElse connessione.Sqlite Is Nothing Then Throw New InvalidOperationException("The command requires an open connection.")
+            If connessione.Lettore IsNot Nothing AndAlso connessione.Lettore.Vivo() Then Throw New InvalidOperationException("There is already an open DataReader associated with this Connection which must be closed first.")
             Dim c As New SqliteCommand(Traduci(sql), connessione.Sqlite)
             For Each valore As Object In Parameters.Valori
                 c.Parameters.Add(New SqliteParameter With {.Value = valore})
@@ -101,7 +104,8 @@ Namespace System.Data.OleDb
                     Next
                     righe.Add(riga)
                 End While
-                Return New OleDbDataReader(connessione, nomi, righe)
+                connessione.Lettore = New OleDbDataReader(connessione, nomi, righe)
+                Return connessione.Lettore
             End Using
         End Function
 
@@ -121,7 +125,7 @@ Namespace System.Data.OleDb
     End Class
 
     ''' <summary>
-    ''' Rows read by ExecuteReader. It ends when its connection closes. A column read with no
+    ''' Rows read by ExecuteReader. It ends when it or its connection closes. A column read with no
     ''' current row, or of an unknown name, throws; NULL reads as DBNull.Value.
     ''' </summary>
     Public Class OleDbDataReader
@@ -130,6 +134,7 @@ Namespace System.Data.OleDb
         Private ReadOnly nomi() As String
         Private ReadOnly righe As List(Of Object())
         Private posizione As Integer = -1
+        Private chiuso As Boolean
 
         Friend Sub New(ByVal connessione As OleDbConnection, ByVal nomi() As String, ByVal righe As List(Of Object()))
             Me.connessione = connessione
@@ -138,8 +143,16 @@ Namespace System.Data.OleDb
             Me.righe = righe
         End Sub
 
+        Friend Function Vivo() As Boolean
+            Return Not chiuso AndAlso connessione.Sqlite IsNot Nothing AndAlso connessione.Aperture = apertura
+        End Function
+
         Private Sub Aperto()
-            If connessione.Sqlite Is Nothing OrElse connessione.Aperture <> apertura Then Throw New InvalidOperationException("Invalid attempt to read when the reader is closed.")
+            If Not Vivo() Then Throw New InvalidOperationException("Invalid attempt to read when the reader is closed.")
+        End Sub
+
+        Public Sub Close()
+            chiuso = True
         End Sub
 
         Public Function Read() As Boolean
