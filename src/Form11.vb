@@ -61,6 +61,7 @@ Public Class Form11
             count = cmd.ExecuteScalar()
             selid = count
             sel = Replace(e.Node.Text, "'", "''")
+            conn.Close()
 
         End If
 
@@ -207,6 +208,7 @@ Public Class Form11
                             ' Keys count from 1 in id order, so the third action gets "73-azione".
                             MDIParent1.a(7).Nodes.Add("7" & conta & "-" & "azione", rs("1"))
                         End While
+                        conn11.Close()
                     End If
                 End If
             End If
@@ -369,6 +371,7 @@ Public Class Form11
                             conta = conta + 1
                             MDIParent1.a(7).Nodes.Add("7" & conta & "-" & "azione", rs("1"))
                         End While
+                        conn11.Close()
                     End If
                 End If
             End If

@@ -60,10 +60,12 @@ Public Class Azioni
     End Sub
 
     <Fact>
-    Public Sub Form11SpostaGiuScambiaLeAzioni()
+    Public Sub Form11SpostaGiuESuScambiaLeAzioni()
         Esegui(Sub()
                    Prepara()
                    Try
+                       ' A node 7 in the tree gets the actions when Form11 rebuilds it.
+                       IO.File.AppendAllText(FileLingua("trw.txt"), "7;1;Elenco azioni;0" & vbLf)
                        Aggiungi("Taglio", "Cucitura")
                        For Each t In {6, 23}
                            Comando("Insert into " & t & "(1,id) values(?,?)", "taglio", 1).ExecuteNonQuery()
@@ -79,6 +81,11 @@ Public Class Azioni
                        Assert.Equal("taglio", Comando("SELECT [1] FROM 23 WHERE id = 2").ExecuteScalar())
                        Assert.Equal("Cucitura", Forme.MDIParent1.TreeView1.Nodes(0).Nodes(1).Nodes(0).Text)
                        Assert.Equal("Cucitura", Forme.Form5.TreeView1.Nodes(0).Text)
+                       Clic(f, f.TreeView1, f.TreeView1.Nodes("2"))
+                       f.Button1.PerformClick()
+                       Assert.Equal("Taglio", Comando("SELECT [1] FROM 5 WHERE id = 1").ExecuteScalar())
+                       Assert.Equal("taglio", Comando("SELECT [1] FROM 23 WHERE id = 1").ExecuteScalar())
+                       Assert.Equal("Taglio", Forme.MDIParent1.TreeView1.Nodes(0).Nodes(1).Nodes(0).Text)
                    Finally
                        Chiudi()
                    End Try
