@@ -172,7 +172,7 @@ Partial Public Class MDIParent1
 
 
                 ' Database rows hang under node 3, so trw.txt must define it. For id 4 the name is
-                ' "74-azione", and a click computes 74 - 71 = 3.
+                ' "74-azione", and a click takes the id after the 7, less one: 3.
                 a(3).Nodes.Add("7" & mydatareader("id") & "-" & "azione", mydatareader("1"))
                 ncicli = ncicli + 1
 

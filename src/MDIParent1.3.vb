@@ -176,6 +176,7 @@ Partial Public Class MDIParent1
                             inizioriga = 10
                             finecicloriga = finecicloriga - 20
                             page.addText(dato2.ToString, inizioriga, finecicloriga, document.getFontReference(sharpPDF.Enumerators.predefinedFont.csHelveticaBold), 10)
+                            stampa1 = ""
                         Case Is > 0
                             If elsep = "tb" Then
                                 If conte > 0 Then
@@ -195,6 +196,7 @@ Partial Public Class MDIParent1
                             If elsep = "op" Then
                                 If conte > 0 Then
                                     stampa1 = dato2.ToString
+                                    stampa2 = ""
                                     If mags(ordine - 1).ToString <> "-" Then
                                         ' An op value of "-" means nothing was chosen. Otherwise
                                         ' the third "-"-separated part is used as an index into
@@ -241,9 +243,16 @@ Partial Public Class MDIParent1
         inizioriga = 10
         finecicloriga = finecicloriga - 20
         page.addText(generale(8), inizioriga, finecicloriga, document.getFontReference(sharpPDF.Enumerators.predefinedFont.csHelveticaBold), 10)
-        ' Each record takes 140 units (five steps of 20 and one of 40). Below the heading at 730,
-        ' five records fit before text drops under the 50 margin used elsewhere.
+        ' Each record takes 140 units (five steps of 20 and one of 40), its last line 80 below where
+        ' it starts. Below the heading at 730 five records fit; a record that would print under the
+        ' 50 margin used elsewhere starts a new page.
         While mags.Read()
+            If finecicloriga < 130 Then
+                contatore41 = contatore41 + 1
+                page.addText(generale(7) & contatore41, 300, 10, document.getFontReference(sharpPDF.Enumerators.predefinedFont.csHelvetica), 8)
+                page = document.addPage()
+                finecicloriga = 750
+            End If
             inizioriga = 10
             finecicloriga = finecicloriga - 20
             stampa1 = ""
@@ -396,8 +405,8 @@ Partial Public Class MDIParent1
                                     page.addText(stampa3, inizioriga, finecicloriga, document.getFontReference(sharpPDF.Enumerators.predefinedFont.csHelvetica), 9)
                                 End If
                                 stampa3 = ""
-                                stampa3 = ""
-                                stampa3 = ""
+                                stampa1 = ""
+                                stampa2 = ""
                             End If
 
                             ' Inside the block above, this test lets tables 6 to 11 always print
@@ -488,6 +497,7 @@ Partial Public Class MDIParent1
                                                 stampa2 = stampa2 & parole(contoq) & " "
 
                                             Next
+                                            finecicloriga = finecicloriga - 10
                                         End If
                                         page.addText(stampa2, inizioriga, finecicloriga, document.getFontReference(sharpPDF.Enumerators.predefinedFont.csHelvetica), 8)
 
@@ -555,6 +565,7 @@ Partial Public Class MDIParent1
             Next
 
         End While
+        nconnezione4.Close()
 
         contatore41 = contatore41 + 1
         page.addText(generale(7) & contatore41, 300, 10, document.getFontReference(sharpPDF.Enumerators.predefinedFont.csHelvetica), 8)
@@ -862,8 +873,8 @@ Partial Public Class MDIParent1
                 inizioriga = 10
                 finecicloriga = finecicloriga - 35
             End While
-        Catch
-
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
         nconnezione1.Close()
 

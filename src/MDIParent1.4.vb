@@ -122,9 +122,12 @@ Partial Public Class MDIParent1
                 spl = New StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\f22-it.txt", System.Text.Encoding.UTF8)
 
             Catch ex As Exception
-                spl.Close()
+                MsgBox(ex.Message)
+                mycnn.Close()
+                Exit Sub
             End Try
             Try
+                spl.Close()
                 spl = New StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\f22-it.txt", System.Text.Encoding.UTF8)
 
             Catch ex As Exception
@@ -151,6 +154,7 @@ Partial Public Class MDIParent1
                     End If
                 End If
             Loop While sp IsNot Nothing
+            spl.Close()
             ' Any single matched answer is enough to rule NIOSH out.
             If (somma > 0) Then
                 verificaniosh(indice) = 0
@@ -180,11 +184,14 @@ Partial Public Class MDIParent1
             Try
                 spl = New StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\f23-it.txt", System.Text.Encoding.UTF8)
             Catch ex As Exception
-                spl.Close()
+                MsgBox(ex.Message)
+                mycnn.Close()
+                Exit Sub
             End Try
             'carica la prima parte di question sulla base della lingua
 
             Try
+                spl.Close()
                 spl = New StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\f23-it.txt", System.Text.Encoding.UTF8)
             Catch ex As Exception
 
@@ -204,6 +211,7 @@ Partial Public Class MDIParent1
                     End If
                 End If
             Loop While sp IsNot Nothing
+            spl.Close()
             If (somma > 0) Then
                 verificastrain(indice) = 0
                 motivostrain(indice) = Str9

@@ -225,13 +225,13 @@ Partial Public Class MDIParent1
                 ' The checks run in order and later matches overwrite earlier ones. For example,
                 ' 15 first gets the very-mild text here, then the 14.1–22.5 check replaces it with
                 ' the medium text.
-                If ocrad > 11.1 Then
+                If ocrad > 11 Then
                     risultatoocrad = "Rischio molto lieve- valore " & ocrad
                 End If
                 If ocrad >= 14.1 And ocrad <= 22.5 Then
                     risultatoocrad = "Rischio medio- valore " & ocrad
                 End If
-                If ocrad > 22.6 Then
+                If ocrad > 22.5 Then
                     risultatoocrad = generale(38) & "- valore " & ocrad
 
                 End If
@@ -241,13 +241,13 @@ Partial Public Class MDIParent1
 
                 End If
 
-                If spocras > 11.1 Then
+                If spocras > 11 Then
                     risultatoocras = "Rischio molto lieve- valore " & spocras
                 End If
                 If spocras >= 14.1 And spocras <= 22.5 Then
                     risultatoocras = "Rischio medio- valore " & spocras
                 End If
-                If spocras > 22.6 Then
+                If spocras > 22.5 Then
                     risultatoocras = generale(38) & "- valore " & spocras
                 End If
 
@@ -262,7 +262,7 @@ Partial Public Class MDIParent1
                 If la <= 0.75 Then
                     risultatolm = generale(28)
                 End If
-                If la >= 0.76 And la <= 1.25 Then
+                If la > 0.75 And la <= 1.25 Then
                     risultatolm = generale(29)
                 End If
                 If la > 1.25 And la <= 3 Then

@@ -36,6 +36,15 @@ Public Class Stampa
                        valori.Add(id)
                        Inserisci("6", colonne, valori)
                    Next
+                   ' Six actions do not fit on the page of the list.
+                   For id As Integer = 3 To 6
+                       Inserisci("5", "id,1,2,3,4,5", {id, "Azione " & id, "Descrizione " & id, "", "Mario", "Bianchi"})
+                       attese.Add(Riga(generale(10) & ": Azione " & id))
+                   Next
+                   ' A heading after the answers of table 1 and of sheet 6.
+                   IO.File.AppendAllText(lingua & "f1-it.txt", "b.0;Fine dati generali;tb" & vbLf)
+                   IO.File.AppendAllText(lingua & "f6-it.txt", "b.0;Fine operatori;tb;;;0" & vbLf)
+                   attese.AddRange({Riga("Fine dati generali"), Riga("Fine operatori Azione 2")})
                    ' Action 1's OCRA pages and NIOSH sheet, saved with Form6's own Salva.
                    Avvia(file)
                    Apri(14, 1).Button2.PerformClick()
@@ -53,6 +62,15 @@ Public Class Stampa
         IO.File.Delete(pdf)
         For Each attesa In attese
             Assert.Contains(attesa, testo)
+        Next
+        ' Each answer prints once, the last one of a table too, and no line falls below the footer.
+        Dim volte = Function(s As String) (testo.Length - testo.Replace(s, "").Length) \ s.Length
+        Assert.Equal(1, volte(": Nessuna)"))
+        For Each attesa In attese.Where(Function(a) a.StartsWith("( - "))
+            Assert.Equal(attese.Where(Function(a) a = attesa).Count(), volte(attesa))
+        Next
+        For Each y As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(testo, " (-?\d+) Td ")
+            Assert.InRange(CInt(y.Groups(1).Value), 10, 842)
         Next
         ' Every page carries its number.
         Dim pagine = CInt(Text.RegularExpressions.Regex.Match(testo, "/Count (\d+)").Groups(1).Value)
