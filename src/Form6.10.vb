@@ -33,7 +33,7 @@ Partial Public Class Form6
                     nomett = nomec(0)
                     ' The first field must be "name.number", and the number is the index into
                     ' every control array. Without a dot, or with a non-numeric part, this throws
-                    ' and the empty Catch drops the rest of the section.
+                    ' and the Catch shows the error and drops the rest of the section.
                     nro = nomec(1)
                     etichetta = a(1)
                     c = a(2)
@@ -206,7 +206,8 @@ Partial Public Class Form6
             pp7(cicli).Height = 70 * nro
             strm.Close()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+            If strm IsNot Nothing Then strm.Close()
         End Try
         ' This runs even when reading failed, so the next section is always built.
         formazioni = 17

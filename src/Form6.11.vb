@@ -307,6 +307,7 @@ Partial Public Class Form6
             cn.Close()
         Catch ex As Exception
             MsgBox(ex.Message)
+            cn.Close()
         End Try
     End Sub
     Private Sub riprendiattiva()
@@ -469,6 +470,7 @@ Partial Public Class Form6
             Loop
         End If
         cn.Close()
+        cn1.Close()
     End Sub
 
 

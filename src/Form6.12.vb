@@ -39,6 +39,7 @@ Partial Public Class Form6
             ' The first press after a direct jump counts back from formazioni, e.g. 9 gives 8.
             ' Setting comandapuls makes later presses decrement dacaricare instead.
             dacaricare = formazioni - 1
+            formazioni = dacaricare
             Call singoli()
             vengoda = dacaricare
             comandapuls = 1

@@ -139,9 +139,12 @@ Partial Public Class Form6
             ' AllUsersApplicationData\Lingua\<variabilelingua>\f<formazioni>-it.txt.
             MyR = New StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\f" & formazioni & "-it.txt", System.Text.Encoding.UTF8)
         Catch ex As Exception
-            MyR.Close()
+            MsgBox(ex.Message)
+            connag.Close()
+            Exit Sub
         End Try
         Try
+            MyR.Close()
             MyR = New StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\f" & formazioni & "-it.txt", System.Text.Encoding.UTF8)
         Catch ex As Exception
         End Try
@@ -223,9 +226,9 @@ Partial Public Class Form6
                         tb1(posizione).Name = String.Format("Fp" & formazioni & "-{0}", posizione)
                         tb1(posizione).Width = 200
                         If varstoria5 > 0 Then
-                            ' Saved columns follow field order: position N is column N - 1. The
-                            ' column must not be null, because assigning DBNull to Text fails.
-                            tb1(posizione).Text = myreader2(posizione - 1)
+                            ' Saved columns follow field order: position N is column N - 1. A null
+                            ' column (a row added to the file after the save) shows empty.
+                            tb1(posizione).Text = myreader2(posizione - 1).ToString
                         End If
                     End If
                     If scelta = "cb" Then
@@ -448,7 +451,7 @@ Partial Public Class Form6
                             End If
                             ' The list may have been rebuilt just above, so the index applies to
                             ' the rebuilt items.
-                            cb1(posizione).SelectedIndex = division3(0)
+                            cb1(posizione).SelectedIndex = Val(division3(0))
                         End If
                     End If
                     If scelta = "op" Then

@@ -300,8 +300,8 @@ Partial Public Class Form6
         Dim pezzetti = Split(sender.name, "-")
         Dim ida
 
-        Dim fff As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
-        Dim fff2 As New Font("Microsoft Sans Serif", 8, FontStyle.Regular)
+        Static fff As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
+        Static fff2 As New Font("Microsoft Sans Serif", 8, FontStyle.Regular)
 
 
         For i As Integer = 1 To ncontrolli4

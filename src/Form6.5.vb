@@ -128,7 +128,7 @@ Partial Public Class Form6
                 End If
             End If
             If ca = "Fp14-15" Then
-                If indiceca Or indiceca = 2 Then
+                If indiceca = 3 Or indiceca = 2 Then
                     cb1(15).Items.Clear()
                     cb1(15).Items.Add("")
                     cb1(15).Items.Add("2 " & generale(83) & " 10 " & generale(81))
@@ -243,7 +243,7 @@ Partial Public Class Form6
                 End If
             End If
             If ca = "Fp15-15" Then
-                If indiceca Or indiceca = 2 Then
+                If indiceca = 3 Or indiceca = 2 Then
                     ocb1(15).Items.Clear()
                     ocb1(15).Items.Add("")
                     ocb1(15).Items.Add("2 " & generale(83) & " 10 " & generale(81))

@@ -49,9 +49,12 @@ Partial Public Class Form6
         Try
             letturaocra = New StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\f" & formazioni & "-it.txt", System.Text.Encoding.UTF8)
         Catch ex As Exception
-            letturaocra.Close()
+            MsgBox(ex.Message)
+            connessionecca4.Close()
+            Exit Sub
         End Try
         Try
+            letturaocra.Close()
             letturaocra = New StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\f" & formazioni & "-it.txt", System.Text.Encoding.UTF8)
         Catch ex As Exception
         End Try
@@ -133,7 +136,7 @@ Partial Public Class Form6
                         tb1(partenza).Name = String.Format("Fp" & formazioni & "-{0}", partenza)
                         tb1(partenza).Width = 200
                         If vecchio > 0 Then
-                            tb1(partenza).Text = datareader1ocra(partenza - 1)
+                            tb1(partenza).Text = datareader1ocra(partenza - 1).ToString
                         End If
                     End If
 
@@ -217,7 +220,7 @@ Partial Public Class Form6
                             sq4 = Split(datareader1ocra(partenza - 1).ToString, "--")
                             ' The saved value is "index--..."; its first part must be within the
                             ' list just built, or the assignment throws.
-                            cb1(partenza).SelectedIndex = sq4(0)
+                            cb1(partenza).SelectedIndex = Val(sq4(0))
                         End If
                     End If
                     If ncol0 = "op" Then

@@ -28,9 +28,11 @@ Partial Public Class Form6
         Try
             stream = New System.IO.StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\f" & formazioni & "-it.txt", System.Text.Encoding.UTF8)
         Catch ex As Exception
-            stream.Close()
+            MsgBox(ex.Message)
+            Exit Sub
         End Try
         Try
+            stream.Close()
             stream = New System.IO.StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\f" & formazioni & "-it.txt", System.Text.Encoding.UTF8)
         Catch ex As Exception
 

@@ -50,10 +50,13 @@ Partial Public Class Form6
             ' read as UTF-8.
             sr = New StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\f" & formazioni & "-it.txt", System.Text.Encoding.UTF8)
         Catch Err As Exception
-            sr.Close()
+            MsgBox(Err.Message)
+            oleConnection.Close()
+            Exit Sub
         End Try
 
         Try
+            sr.Close()
             sr = New StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\f" & formazioni & "-it.txt", System.Text.Encoding.UTF8)
         Catch Err As Exception
         End Try
@@ -107,7 +110,7 @@ Partial Public Class Form6
                         upp1(x7).Size = New Size(800, 39)
                         upp1(x7).BorderStyle = BorderStyle.FixedSingle
                         upp1(x7).Name = String.Format("Fp" & formazioni & "-{0}", x7)
-                        AddHandler pp1(x7).MouseHover, AddressOf evidenzia
+                        AddHandler upp1(x7).MouseHover, AddressOf evidenzia
                         upb(x7) = New PictureBox
                         upb(x7).Size = New Size(20, 20)
                         upb(x7).Parent = upp1(x7)
@@ -139,7 +142,7 @@ Partial Public Class Form6
                         utb1(x7).Width = 200
 
                         If gg > 0 Then
-                            utb1(x7).Text = myreader(x7 - 1)
+                            utb1(x7).Text = myreader(x7 - 1).ToString
                         End If
                     End If
 
@@ -150,7 +153,7 @@ Partial Public Class Form6
                         upp1(x7).FlowDirection = System.Windows.Forms.FlowDirection.LeftToRight
                         upp1(x7).BorderStyle = BorderStyle.FixedSingle
                         upp1(x7).Name = String.Format("Fp" & formazioni & "-{0}", x7)
-                        AddHandler pp1(x7).MouseHover, AddressOf evidenzia
+                        AddHandler upp1(x7).MouseHover, AddressOf evidenzia
                         upb(x7) = New PictureBox
                         upb(x7).Size = New Size(20, 20)
                         upb(x7).Parent = upp1(x7)
@@ -204,7 +207,7 @@ Partial Public Class Form6
                             ' The stored value starts with the selected index, so "2--No" selects
                             ' index 2.
                             valsel = Split(myreader(x7 - 1).ToString, "--")
-                            ucb1(x7).SelectedIndex = valsel(0)
+                            ucb1(x7).SelectedIndex = Val(valsel(0))
 
                         End If
                     End If
@@ -242,7 +245,7 @@ Partial Public Class Form6
                         ulb1(x7).Width = 568
                         ulb1(x7).Height = 60
 
-                        AddHandler lb1(x7).MouseHover, AddressOf evidenzia
+                        AddHandler ulb1(x7).MouseHover, AddressOf evidenzia
 
 
                         index = 0

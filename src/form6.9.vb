@@ -55,7 +55,7 @@ Partial Public Class Form6
         total = variabile1
         ' total holds the row count from the query above; every If total > 0 below leaves the
         ' fields empty when no saved row exists.
-        Dim sql1 As String = "SELECT * FROM 4 where id = " & total + 1
+        Dim sql1 As String = "SELECT * FROM 4 where id = " & ciclochiuso + 1
         Dim answer1 As OleDb.OleDbCommand = New OleDb.OleDbCommand(sql1, myconx)
         Dim reader1 As OleDb.OleDbDataReader = answer1.ExecuteReader()
 
@@ -89,8 +89,8 @@ Partial Public Class Form6
 
         Dim reader As System.IO.StreamReader
         ' Only file parsing and control building are inside Try; a short line, a non-numeric index
-        ' or a bad saved value jumps to the empty Catch, skipping the remaining lines, the height
-        ' and both closes.
+        ' or a bad saved value jumps to the Catch, which shows the error and closes the file and
+        ' the connection, skipping the remaining lines and the height.
         Try
 
             reader = New System.IO.StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\f" & formazioni & "-it.txt", System.Text.Encoding.UTF8)
@@ -366,6 +366,9 @@ Partial Public Class Form6
 
             myconx.Close()
         Catch ex As Exception
+            MsgBox(ex.Message)
+            If reader IsNot Nothing Then reader.Close()
+            myconx.Close()
         End Try
         ' Runs even after a caught exception; failures in the database reads above the Try are not
         ' caught here.

@@ -174,9 +174,5 @@ Public Module Prova
         Forme.MDIParent1 = Nothing
         Forme.Form8 = Nothing
         stosumetodi = 0
-        ' The sheet builders open their language file twice and close one reader: the other holds
-        ' the file (Mono keeps Windows' sharing rules) until it is finalized.
-        GC.Collect()
-        GC.WaitForPendingFinalizers()
     End Sub
 End Module

@@ -99,6 +99,42 @@ Public Class Schede
                End Sub)
     End Sub
     <Fact>
+    Public Sub OcraSenzaIlFileDiUnaPaginaLoDice()
+        Esegui(Sub()
+                   For Each pagina In {14, 15, 16}
+                       Nuova()
+                       IO.File.Delete(FileLingua("f" & pagina & "-it.txt"))
+                       Dim messaggi As New List(Of String)
+                       Rispondi(ChiudiMessaggio(messaggi))
+                       Apri(14, 1)
+                       Assert.Single(messaggi)
+                   Next
+                   Chiudi()
+               End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Rows added to the complementary factors after the page was saved open empty, and every row
+    ''' of that page highlights its question.
+    ''' </summary>
+    <Fact>
+    Public Sub OcraRigheAggiunteDopoIlSalvataggioSiApronoVuoteEEvidenziano()
+        Esegui(Sub()
+                   Nuova()
+                   Apri(14, 1).Button2.PerformClick()
+                   IO.File.AppendAllText(FileLingua("f16-it.txt"), "a.8;Nota;tb;;;0" & vbLf & "a.9;Scelta;cb--sì--no;;;0" & vbLf)
+                   Dim f = Apri(14, 1)
+                   Assert.Equal({"", "0"}, {f.utb1(8).Text, CStr(f.ucb1(9).SelectedIndex)})
+                   Dim passa = GetType(Control).GetMethod("OnMouseHover", BindingFlags.NonPublic Or BindingFlags.Instance)
+                   For Each riga In New Control() {f.upp1(8), f.upp1(9), f.ulb1(1)}
+                       passa.Invoke(riga, {EventArgs.Empty})
+                       Assert.True(f.lb1(CInt(Split(riga.Name, "-")(1))).Font.Bold, riga.Name)
+                   Next
+                   Chiudi()
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub NioshUnSoloOperatoreSalvatoERiaperto()
         Esegui(Sub()
                    Nuova()
