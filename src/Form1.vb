@@ -88,6 +88,7 @@ Public Class Form1
             sr.Close()
         Catch ex As Exception
             MsgBox(ex.Message)
+            If sr IsNot Nothing Then sr.Close()
         End Try
     End Sub
 
@@ -158,9 +159,11 @@ Public Class Form1
             error_insert_sql_server = cmd.ExecuteNonQuery()
             MyConnection.Close()
         Catch ex As Exception
+            ' A failed save keeps this form open with what was typed.
             MsgBox(ex.Message)
+            MyConnection.Close()
+            Exit Sub
         End Try
-        ' This runs even after a failed save, because the Catch only shows the message.
         Form5.MdiParent = MDIParent1
         Form5.Show()
         Form5.Top = 0
@@ -256,7 +259,7 @@ Public Class Form1
                             ' Field 1 shows nomefera instead; any other field n shows column n-1
                             ' of the first row.
                             If Numero_valutazioni > 0 And puntatore <> 1 Then
-                                tb1(puntatore).Text = MyReader3(puntatore - 1)
+                                tb1(puntatore).Text = MyReader3(puntatore - 1).ToString
                             End If
                         End If
                         ' 
@@ -274,7 +277,9 @@ Public Class Form1
             sr.Close()
         Catch e As Exception
             MsgBox(e.Message)
+            If sr IsNot Nothing Then sr.Close()
         End Try
+        MyConnection.Close()
 
     End Sub
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
