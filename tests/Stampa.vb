@@ -19,8 +19,7 @@ Public Class Stampa
                    Inserisci("1", "1,2,3,4,5,6,7", {"Uffici 2024", "Officina Rossi", "Via Po 1", "Amministrazione", "3/5/2024", "Carla Verdi", "Nessuna"})
                    attese.AddRange({Riga(generale(136)), Riga(generale(137)), ": Officina Rossi)", ": Carla Verdi)", Riga(generale(8)), Riga(generale(13))})
                    ' Sheet 6 of each action answers every position by its type, as Form6 saves it.
-                   Dim lingua = My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "/Lingua/it/"
-                   Dim righe = IO.File.ReadAllLines(lingua & "f6-it.txt").Skip(1)
+                   Dim righe = IO.File.ReadAllLines(FileLingua("f6-it.txt")).Skip(1)
                    For id As Integer = 1 To 2
                        Inserisci("5", "id,1,2,3,4,5", {id, "Azione " & id, "Descrizione " & id, "", "Mario", "Bianchi"})
                        attese.Add(Riga(generale(10) & ": Azione " & id))
@@ -42,14 +41,14 @@ Public Class Stampa
                        attese.Add(Riga(generale(10) & ": Azione " & id))
                    Next
                    ' A heading after the answers of table 1 and of sheet 6.
-                   IO.File.AppendAllText(lingua & "f1-it.txt", "b.0;Fine dati generali;tb" & vbLf)
-                   IO.File.AppendAllText(lingua & "f6-it.txt", "b.0;Fine operatori;tb;;;0" & vbLf)
+                   IO.File.AppendAllText(FileLingua("f1-it.txt"), "b.0;Fine dati generali;tb" & vbLf)
+                   IO.File.AppendAllText(FileLingua("f6-it.txt"), "b.0;Fine operatori;tb;;;0" & vbLf)
                    attese.AddRange({Riga("Fine dati generali"), Riga("Fine operatori Azione 2")})
                    ' Action 1's OCRA pages and NIOSH sheet, saved with Form6's own Salva.
                    Avvia(file)
                    Apri(14, 1).Button2.PerformClick()
                    Apri(18, 1).Button1.PerformClick()
-                   attese.Add(Riga(IO.File.ReadAllLines(lingua & "f18-it.txt")(0).Split(";"c)(1) & " Azione 1"))
+                   attese.Add(Riga(IO.File.ReadAllLines(FileLingua("f18-it.txt"))(0).Split(";"c)(1) & " Azione 1"))
                    Rispondi(ScegliFile(pdf))
                    Rispondi(ChiudiMessaggio(messaggi))
                    Try
