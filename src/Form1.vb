@@ -99,17 +99,17 @@ Public Class Form1
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim c As Control
         Dim chh As String
-        Dim razza As String
+        Dim scriviinsert As String
         Dim scriviupdate As String
         Dim contatore_record
         Dim valori As New List(Of String)
         Dim cmd, cmd12 As OleDb.OleDbCommand
         Dim MyConnection As OleDb.OleDbConnection
-        Dim error_insert_sql_server As Integer
+        Dim righe As Integer
         chh = "Provider=Microsoft.JET.OLEDB.4.0;Data Source="
         ' Seven columns are named, so FlowLayoutPanel2 must hold exactly seven inputs or the
         ' insert fails.
-        razza = "Insert into 1(1,2,3,4,5,6,7) values("
+        scriviinsert = "Insert into 1(1,2,3,4,5,6,7) values("
         scriviupdate = "UPDATE 1 SET "
         contatore_record = 1
         For Each c In FlowLayoutPanel2.Controls
@@ -120,14 +120,14 @@ Public Class Form1
                     MsgBox("Nome valutazione Obbligatorio")
                     Exit Sub
                 Else
-                    razza = razza & "?"
+                    scriviinsert = scriviinsert & "?"
                     ' Column names are the control's position, for example the third control maps
                     ' to [3].
                     scriviupdate = scriviupdate & " [" & contatore_record & "]= ?"
                     valori.Add(c.Text)
                 End If
             Else
-                razza = razza & ",?"
+                scriviinsert = scriviinsert & ",?"
                 scriviupdate = scriviupdate & ", [" & contatore_record & "]= ?"
                 valori.Add(c.Text)
             End If
@@ -135,12 +135,11 @@ Public Class Form1
             If Len(c.Name) > 2 Then
             End If
         Next
-        razza = razza & ")"
-        scriviupdate = scriviupdate
+        scriviinsert = scriviinsert & ")"
         chh = chh & nomefera
         MyConnection = New OleDb.OleDbConnection(chh)
         MyConnection.Open()
-        cmd = New OleDb.OleDbCommand(razza, MyConnection)
+        cmd = New OleDb.OleDbCommand(scriviinsert, MyConnection)
         cmd12 = New OleDb.OleDbCommand(scriviupdate, MyConnection)
         For Each valore As String In valori
             cmd.Parameters.AddWithValue("?", valore)
@@ -149,14 +148,14 @@ Public Class Form1
         Try
             ' The UPDATE has no row filter, so it touches every row; only a count of exactly 1
             ' skips the insert, and a count of 0 falls through to it.
-            error_insert_sql_server = cmd12.ExecuteNonQuery()
-            If error_insert_sql_server = 1 Then
+            righe = cmd12.ExecuteNonQuery()
+            If righe = 1 Then
                 MyConnection.Close()
                 Exit Try
             End If
 
 
-            error_insert_sql_server = cmd.ExecuteNonQuery()
+            righe = cmd.ExecuteNonQuery()
             MyConnection.Close()
         Catch ex As Exception
             ' A failed save keeps this form open with what was typed.
@@ -176,7 +175,6 @@ Public Class Form1
     ''' order.
     ''' </summary>
     Public Sub creoelementi()
-        Dim mydata
         Dim cmd As OleDb.OleDbCommand, MyReader3 As OleDb.OleDbDataReader
         Dim MyConnection As OleDb.OleDbConnection, c As Object
         Dim Numero_valutazioni As Object, chh As Object, chhw As String
@@ -190,8 +188,7 @@ Public Class Form1
 
         chhw = "SELECT COUNT(*) FROM 1"
         cmd = New OleDb.OleDbCommand(chhw, MyConnection)
-        mydata = cmd.ExecuteScalar()
-        Numero_valutazioni = mydata
+        Numero_valutazioni = cmd.ExecuteScalar()
         '-----------------------
         chhw = "SELECT * FROM 1"
         cmd = New OleDb.OleDbCommand(chhw, MyConnection)
@@ -218,9 +215,8 @@ Public Class Form1
                     chiave = riga(0)
                     STRUTTURA = Split(chiave, ".")
                     tag = STRUTTURA(0)
-                    ' The double conversion lets a key such as "x.2" yield 2; the number 0 sets
-                    ' only the caption.
-                    puntatore = CInt(CDbl(STRUTTURA(1)))
+                    ' A key such as "x.2" yields 2; the number 0 sets only the caption.
+                    puntatore = CInt(STRUTTURA(1))
                     descrizione = riga(1)
                     Index = riga(2)
                     If puntatore = 0 Then

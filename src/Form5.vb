@@ -49,7 +49,7 @@ Public Class Form5
                 If linea <> "" Then
                     riga = Split(linea, ";")
                     STRUTTURA = Split(riga(0), ".")
-                    puntatore = CInt(CDbl(STRUTTURA(1)))
+                    puntatore = CInt(STRUTTURA(1))
                     If puntatore = 0 Then
                         Me.Text = riga(1).ToString
                     End If
@@ -84,12 +84,12 @@ Public Class Form5
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim c As Control
         Dim chh As String
-        Dim razza As String, domande As String
+        Dim scriviinsert As String, domande As String
         Dim contatore_record As Integer
         Dim valori As New List(Of String)
         Dim cmd As OleDb.OleDbCommand
         Dim MyConnection As OleDb.OleDbConnection
-        razza = "Insert into 5(id"
+        scriviinsert = "Insert into 5(id"
         domande = "?"
         contatore_record = 1
         For Each c In FlowLayoutPanel2.Controls
@@ -97,19 +97,19 @@ Public Class Form5
                 MsgBox("Nome azione Obbligatorio")
                 Exit Sub
             End If
-            razza = razza & "," & contatore_record
+            scriviinsert = scriviinsert & "," & contatore_record
             domande = domande & ",?"
             valori.Add(c.Text)
             contatore_record = contatore_record + 1
         Next
-        razza = razza & ") values(" & domande & ")"
+        scriviinsert = scriviinsert & ") values(" & domande & ")"
         chh = "Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & nomefera
         MyConnection = New OleDb.OleDbConnection(chh)
         MyConnection.Open()
         Try
             cmd = New OleDb.OleDbCommand("SELECT COUNT(*) FROM 5", MyConnection)
             Dim nuovo As Integer = CInt(cmd.ExecuteScalar()) + 1
-            cmd = New OleDb.OleDbCommand(razza, MyConnection)
+            cmd = New OleDb.OleDbCommand(scriviinsert, MyConnection)
             cmd.Parameters.AddWithValue("?", nuovo)
             For Each valore As String In valori
                 cmd.Parameters.AddWithValue("?", valore)

@@ -77,7 +77,7 @@ Partial Public Class Form6
         Dim pos, righe As Integer
         Dim valore As String
         Dim valori As New List(Of String)
-        Dim razza As String = "Insert into " & tabella & "("
+        Dim scriviinsert As String = "Insert into " & tabella & "("
         Dim segni As String = ""
         Dim virgola As String = ""
         Dim scriviupdate As String = "UPDATE " & tabella & " SET "
@@ -99,7 +99,7 @@ Partial Public Class Form6
                 End If
                 If valore IsNot Nothing Then
                     valori.Add(valore)
-                    razza = razza & pos & ","
+                    scriviinsert = scriviinsert & pos & ","
                     segni = segni & "?,"
                     scriviupdate = scriviupdate & virgola & "[" & pos & "]= ?"
                     virgola = ", "
@@ -107,10 +107,10 @@ Partial Public Class Form6
             End If
         Loop Until linea Is Nothing
         sr.Close()
-        razza = razza & "id) values(" & segni & "?)"
+        scriviinsert = scriviinsert & "id) values(" & segni & "?)"
         scriviupdate = scriviupdate & " where id = ?"
         Dim cn As New OleDb.OleDbConnection("Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & nomefera)
-        Dim cm As New OleDb.OleDbCommand(razza, cn)
+        Dim cm As New OleDb.OleDbCommand(scriviinsert, cn)
         Dim cm1 As New OleDb.OleDbCommand(scriviupdate, cn)
         For Each v As String In valori
             cm.Parameters.AddWithValue("?", v)
