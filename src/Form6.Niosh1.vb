@@ -7,7 +7,6 @@ Partial Public Class Form6
 #End Region
 
     Sub creoelementiniosh1()
-        Dim variabile1
         Dim cicoli As OleDb.OleDbDataReader
         Dim myconx As OleDb.OleDbConnection
         Dim annosel As OleDb.OleDbCommand
@@ -28,7 +27,7 @@ Partial Public Class Form6
         'ciclie prende i dati da access
         cicoli = annosel.ExecuteReader()
         cicoli.Read()
-        ' Only the first matching row is read; its column "1" is the company name used in the
+        ' Only the first matching row is read; its column "1" is the action name used in the
         ' window title. If no row matches, Item throws outside the Try.
         nomeaz = cicoli.Item("1")
         'andiamo a chiudere la connessine 
@@ -50,9 +49,7 @@ Partial Public Class Form6
         Dim sql As String = "SELECT COUNT(*) FROM 4 where id = " & ciclochiuso + 1
         cmd = New OleDb.OleDbCommand(sql, myconx)
 
-        variabile1 = cmd.ExecuteScalar()
-        Dim total As Object
-        total = variabile1
+        Dim total As Object = cmd.ExecuteScalar()
         ' total holds the row count from the query above; every If total > 0 below leaves the
         ' fields empty when no saved row exists.
         Dim sql1 As String = "SELECT * FROM 4 where id = " & ciclochiuso + 1
@@ -118,10 +115,9 @@ Partial Public Class Form6
                     Dim cgp0 = cgp2(0)
 
                     'trasformiamo la seconda metà cioè la cella in un valore intero che in questo caso è il secondo quindi indice
-                    Dim cgp3 = cgp2(1)
                     ' Assigning to an Integer converts the text after the dot; a non-numeric value
                     ' throws.
-                    cgp1 = cgp3
+                    cgp1 = cgp2(1)
 
                     'possiamo adesso scriverla in maniera tradizionale
                     testoapp = cg(1)
@@ -142,7 +138,7 @@ Partial Public Class Form6
                         c_g = c_g + 1
                     Next
 
-                    ' Index 0 is the title line: its text followed by the company name read from
+                    ' Index 0 is the title line: its text followed by the action name read from
                     ' table 5.
                     If cgp1 = 0 Then
                         Me.Text = testoapp.ToString + " " + nomeaz
@@ -322,28 +318,26 @@ Partial Public Class Form6
                                 If c_g > 0 Then
 
                                     'dobbiamo dare un nome a ogni controllo 
-                                    Dim xxx, yy
-                                    xxx = cgp1 & c_g
-                                    yy = CType(xxx, Double)
-                                    cp1(yy) = New RadioButton
-                                    cp1(yy).Parent = pp1(cgp1)
-                                    cp1(yy).Margin = New Padding(3, 3, 3, 10)
+                                    Dim chiave As Object = CDbl(cgp1 & c_g)
+                                    cp1(chiave) = New RadioButton
+                                    cp1(chiave).Parent = pp1(cgp1)
+                                    cp1(chiave).Margin = New Padding(3, 3, 3, 10)
                                     ' The saved column holds the name of the checked button, so
                                     ' this name pattern must match what is written to the
                                     ' database.
-                                    cp1(yy).Name = String.Format("Fp" & formazioni & "-{0}-" & c_g, cgp1)
+                                    cp1(chiave).Name = String.Format("Fp" & formazioni & "-{0}-" & c_g, cgp1)
                                     'SE SCENDE SE SCENDENDO LEGGIAMO IL FILE TROVIAMO IL NOME DEL CONTROLLO CHECKED SE UGUALE AL NOME DEL RADIO IN QUEL DETERMINATO MOMENTO SETTIAMO CP1 NAME.CHECKED=TRUE
                                     If total > 0 Then
-                                        If reader1(cgp1 - 1).ToString = cp1(yy).Name Then
-                                            cp1(yy).Checked = True
+                                        If reader1(cgp1 - 1).ToString = cp1(chiave).Name Then
+                                            cp1(chiave).Checked = True
                                         End If
 
                                     End If
 
-                                    cp1(yy).Width = 50
-                                    cp1(yy).Text = Value
-                                    AddHandler cp1(yy).MouseHover, AddressOf evidenzia
-                                    AddHandler cp1(yy).Click, AddressOf attivadisattiva
+                                    cp1(chiave).Width = 50
+                                    cp1(chiave).Text = Value
+                                    AddHandler cp1(chiave).MouseHover, AddressOf evidenzia
+                                    AddHandler cp1(chiave).Click, AddressOf attivadisattiva
 
                                 End If
 

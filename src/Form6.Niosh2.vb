@@ -9,7 +9,7 @@ Partial Public Class Form6
         pp7(cicli).Name = String.Format("Fp" & formazioni & "-{0}", cicli)
         pp7(cicli).Left = 0
         Dim b, a, c, nomec, ecco, nomett As Object
-        Dim codice, etichetta, nome, a1, b1 As Object
+        Dim codice, etichetta, nome, chiave As Object
         Dim d() As String
         Dim nro As Double
         Dim elemento As String
@@ -175,20 +175,19 @@ Partial Public Class Form6
                                 If ecco > 0 Then
                                     ' The radio key joins the field number and option position as
                                     ' digits, so field 3, option 2 gives 32.
-                                    b1 = CStr(nro) & CStr(ecco)
-                                    a1 = CDbl(b1)
-                                    cp1(a1) = New RadioButton
-                                    cp1(a1).Parent = pp1(nro)
-                                    cp1(a1).Margin = New Padding(3, 3, 3, 10)
+                                    chiave = CDbl(nro & ecco)
+                                    cp1(chiave) = New RadioButton
+                                    cp1(chiave).Parent = pp1(nro)
+                                    cp1(chiave).Margin = New Padding(3, 3, 3, 10)
                                     ' For example, with formazioni 16, field 3, option 2 the name
                                     ' is "Fp16-3-2".
-                                    cp1(a1).Name = String.Format(("Fp" & formazioni) & "-{0}-" & ecco, nro)
+                                    cp1(chiave).Name = String.Format(("Fp" & formazioni) & "-{0}-" & ecco, nro)
 
-                                    cp1(a1).Width = 50
-                                    cp1(a1).Text = x
-                                    AddHandler cp1(a1).MouseHover, AddressOf evidenzia
+                                    cp1(chiave).Width = 50
+                                    cp1(chiave).Text = x
+                                    AddHandler cp1(chiave).MouseHover, AddressOf evidenzia
 
-                                    AddHandler cp1(a1).Click, AddressOf attivadisattiva
+                                    AddHandler cp1(chiave).Click, AddressOf attivadisattiva
                                 End If
 
                                 ecco += 1

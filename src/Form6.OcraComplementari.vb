@@ -9,11 +9,11 @@ Partial Public Class Form6
     ''' </summary>
     Public Sub creoelementiocra3()
 
-        Dim legenda As Object
+        Dim tipo As Object
         Dim mycommand As OleDbCommand
         Dim myreader As OleDbDataReader
         Dim rigo As String
-        Dim arrayfast, xx, x3 As Object
+        Dim chiave, x3 As Object
         Dim x, d, a, c, x4, voci, valsel As Object
         Dim index As Object
         Dim x7 As Integer
@@ -24,9 +24,7 @@ Partial Public Class Form6
         'controlla se db vuoto
         Dim sql As String = "SELECT COUNT(*) FROM 16 where id = " & ciclochiuso + 1
         mycommand = New OleDbCommand(sql, oleConnection)
-        Dim count = mycommand.ExecuteScalar
-        Dim gg As Object
-        gg = count
+        Dim gg As Object = mycommand.ExecuteScalar
 
         sql = "SELECT * FROM 16  where id = " & ciclochiuso + 1
         mycommand = New OleDbCommand(sql, oleConnection)
@@ -79,7 +77,7 @@ Partial Public Class Form6
                 a = Split(x3, ".")
                 d = a(0)
                 ' The row number comes after the dot, so "2.7" gives 7. Row 0 builds nothing.
-                x7 = CDbl(a(1))
+                x7 = a(1)
                 x4 = x(1)
                 c = x(2)
                 voci = Split(c, "--")
@@ -89,7 +87,7 @@ Partial Public Class Form6
                 ' The first item names the control: tb, cb or op. The later items are its choices.
                 For Each x2 In voci
                     If index = 0 Then
-                        legenda = x2
+                        tipo = x2
                     Else
                         arraylegge(index) = x2
                     End If
@@ -104,7 +102,7 @@ Partial Public Class Form6
                     ' image and routes clicks to eventoesteso.
                     sext(x7) = x(5)
                     ncontrolli4 = ncontrolli4 + 1
-                    If legenda = "tb" Then
+                    If tipo = "tb" Then
                         upp1(x7) = New FlowLayoutPanel
                         upp1(x7).Parent = upp7(cicli)
                         upp1(x7).Size = New Size(800, 39)
@@ -146,7 +144,7 @@ Partial Public Class Form6
                         End If
                     End If
 
-                    If legenda = "cb" Then
+                    If tipo = "cb" Then
                         upp1(x7) = New FlowLayoutPanel
                         upp1(x7).Parent = upp7(cicli)
                         upp1(x7).Size = New Size(800, 60)
@@ -213,7 +211,7 @@ Partial Public Class Form6
                     End If
 
 
-                    If legenda = "op" Then
+                    If tipo = "op" Then
 
                         upp1(x7) = New FlowLayoutPanel
                         upp1(x7).Parent = upp7(cicli)
@@ -254,27 +252,26 @@ Partial Public Class Form6
                             If index > 0 Then
                                 ' The button key is the row number followed by the choice number
                                 ' as text. Row 3, choice 2 gives "32", stored at ucp1(32).
-                                xx = CStr(x7) + CStr(index)
-                                arrayfast = CDbl(xx)
-                                ucp1(arrayfast) = New RadioButton
-                                ucp1(arrayfast).Parent = upp1(x7)
-                                ucp1(arrayfast).Margin = New System.Windows.Forms.Padding(3, 3, 3, 10)
+                                chiave = CDbl(x7 & index)
+                                ucp1(chiave) = New RadioButton
+                                ucp1(chiave).Parent = upp1(x7)
+                                ucp1(chiave).Margin = New System.Windows.Forms.Padding(3, 3, 3, 10)
                                 ' The name is Fp<formazioni>-<row>-<choice>. The stored answer is
                                 ' compared with this name, so changing the format stops saved
                                 ' choices from being checked again.
-                                ucp1(arrayfast).Name = String.Format("Fp" & formazioni & "-{0}-" & index, x7)
+                                ucp1(chiave).Name = String.Format("Fp" & formazioni & "-{0}-" & index, x7)
 
                                 If gg > 0 Then
-                                    If myreader(x7 - 1).ToString = (ucp1(arrayfast).Name) Then
-                                        ucp1(arrayfast).Checked = True
+                                    If myreader(x7 - 1).ToString = (ucp1(chiave).Name) Then
+                                        ucp1(chiave).Checked = True
                                     Else
                                     End If
                                 End If
 
-                                ucp1(arrayfast).Width = 50
-                                ucp1(arrayfast).Text = x2
-                                AddHandler ucp1(arrayfast).MouseHover, AddressOf evidenzia
-                                AddHandler ucp1(arrayfast).Click, AddressOf attivadisattiva
+                                ucp1(chiave).Width = 50
+                                ucp1(chiave).Text = x2
+                                AddHandler ucp1(chiave).MouseHover, AddressOf evidenzia
+                                AddHandler ucp1(chiave).Click, AddressOf attivadisattiva
                             End If
                             index = index + 1
                         Next

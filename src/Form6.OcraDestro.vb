@@ -9,9 +9,9 @@ Partial Public Class Form6
         Label1.Visible = False
         vengoda = 14
         Dim fieldsArrayocra
-        Dim ficf, colonne, tipocontrollo, nomecontrolloocra, spezzaocra
+        Dim ficf, colonne, etichetta, nomecontrolloocra, spezzaocra
         Dim stringciclo As String
-        Dim numero, vecchio, ncol0, datavecchiaocra
+        Dim vecchio, ncol0, voci
         Dim partenza As Integer
         Dim commaocra() As String
         Dim lin4, ncol As Object
@@ -29,8 +29,7 @@ Partial Public Class Form6
         ' are filled into the controls below.
         sqlocra2 = "SELECT COUNT(*) FROM 14 Where id = " & (ciclochiuso + 1)
         command3 = New OleDbCommand(sqlocra2, connessionecca4)
-        numero = command3.ExecuteScalar
-        vecchio = numero
+        vecchio = command3.ExecuteScalar
         sqlocra2 = "SELECT * FROM 14 Where id = " & (ciclochiuso + 1)
         command3 = New OleDbCommand(sqlocra2, connessionecca4)
         datareader1ocra = command3.ExecuteReader()
@@ -72,14 +71,14 @@ Partial Public Class Form6
                 ficf = spezzaocra(0)
                 ' The number after the dot is the item position, e.g. "x.3" gives 3; it indexes
                 ' every control array and the saved column.
-                partenza = CInt(CDbl(spezzaocra(1)))
-                tipocontrollo = colonne(1)
+                partenza = CInt(spezzaocra(1))
+                etichetta = colonne(1)
                 fieldsArrayocra = colonne(2)
                 ' The first piece is the control kind (tb, cb or op); the remaining pieces are the
                 ' choices shown to the user.
-                datavecchiaocra = Split(fieldsArrayocra, "--")
+                voci = Split(fieldsArrayocra, "--")
                 ncol = 0
-                For Each lin4 In datavecchiaocra
+                For Each lin4 In voci
                     If ncol = 0 Then
                         ncol0 = lin4
                     Else
@@ -88,7 +87,7 @@ Partial Public Class Form6
                     ncol = ncol + 1
                 Next
                 ' Position 0 is the header line: it creates no control, only sets the title from
-                ' the company name in table 5.
+                ' the action name in table 5.
                 If partenza = 0 Then
                     connessionessal.Open()
                     commandd4 = New OleDbCommand("SELECT * FROM 5 where id =" & (ciclochiuso + 1) & " order by id asc", connessionessal)
@@ -123,7 +122,7 @@ Partial Public Class Form6
                         End If
                         lb1(partenza).AutoSize = True
                         lb1(partenza).Parent = pp1(partenza)
-                        lb1(partenza).Text = tipocontrollo.ToString
+                        lb1(partenza).Text = etichetta.ToString
                         lb1(partenza).Name = String.Format("l-{0}", partenza)
                         ' Turning AutoSize off after parenting keeps the label at a fixed 360 x 60
                         ' box so long text wraps.
@@ -160,7 +159,7 @@ Partial Public Class Form6
                         End If
                         lb1(partenza).AutoSize = True
                         lb1(partenza).Parent = pp1(partenza)
-                        lb1(partenza).Text = tipocontrollo.ToString
+                        lb1(partenza).Text = etichetta.ToString
                         lb1(partenza).Name = String.Format("l-{0}", partenza)
                         lb1(partenza).AutoSize = False
                         lb1(partenza).Width = 360
@@ -178,7 +177,7 @@ Partial Public Class Form6
                         ' For these items the first piece (the "cb" kind) becomes a blank entry,
                         ' so index 0 always means no answer.
                         If partenza = 1 Or partenza = 2 Or partenza = 3 Or partenza = 4 Or partenza = 5 Or partenza = 6 Or partenza = 10 Or partenza = 8 Or partenza = 12 Or partenza = 14 Or partenza = 16 Then
-                            For Each lin4 In datavecchiaocra
+                            For Each lin4 In voci
                                 If ncol = 0 Then
                                     cb1(partenza).Items.Add("")
                                 Else
@@ -243,32 +242,31 @@ Partial Public Class Form6
                         End If
                         lb1(partenza).AutoSize = True
                         lb1(partenza).Parent = pp1(partenza)
-                        lb1(partenza).Text = tipocontrollo.ToString
+                        lb1(partenza).Text = etichetta.ToString
                         lb1(partenza).Name = String.Format("l-{0}", partenza)
                         lb1(partenza).AutoSize = False
                         lb1(partenza).Width = 560
                         lb1(partenza).Height = 60
                         ncol = 0
-                        For Each lin3 As Object In datavecchiaocra
+                        For Each lin3 As Object In voci
                             If ncol > 0 Then
                                 ' Button slot is the digits of position and choice joined, e.g.
                                 ' item 3 choice 2 is slot 32; cp1 must be large enough for the
                                 ' highest such number.
-                                Dim npp1 As Object = partenza & ncol
-                                Dim npp As Object = CDbl(npp1)
-                                cp1(npp) = New RadioButton
-                                cp1(npp).Parent = pp1(partenza)
-                                cp1(npp).Margin = New Windows.Forms.Padding(3, 3, 3, 10)
+                                Dim chiave As Object = CDbl(partenza & ncol)
+                                cp1(chiave) = New RadioButton
+                                cp1(chiave).Parent = pp1(partenza)
+                                cp1(chiave).Margin = New Windows.Forms.Padding(3, 3, 3, 10)
                                 ' Names look like "Fp14-3-2"; the saved value for an option item
                                 ' is the name of the checked button, which is how it is matched
                                 ' back.
-                                cp1(npp).Name = String.Format("Fp" & formazioni & "-{0}-" & ncol, partenza)
+                                cp1(chiave).Name = String.Format("Fp" & formazioni & "-{0}-" & ncol, partenza)
                                 If vecchio > 0 Then
-                                    If datareader1ocra(partenza - 1).ToString = cp1(npp).Name Then cp1(npp).Checked = True
+                                    If datareader1ocra(partenza - 1).ToString = cp1(chiave).Name Then cp1(chiave).Checked = True
                                 End If
-                                cp1(npp).Width = 50
-                                cp1(npp).Text = lin3
-                                AddHandler cp1(npp).Click, AddressOf attivadisattiva
+                                cp1(chiave).Width = 50
+                                cp1(chiave).Text = lin3
+                                AddHandler cp1(chiave).Click, AddressOf attivadisattiva
                             End If
                             ncol = ncol + 1
                         Next

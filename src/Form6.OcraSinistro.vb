@@ -49,7 +49,6 @@ Partial Public Class Form6
                 Dim campi() As String = Split(text_in, ";")
                 Dim param As Object = campi(0)
                 Dim prima() As String = Split(param, ".")
-                Dim fine As Object = prima(0)
                 ' num is the field index into every control array. Each ReDim Preserve sets the
                 ' upper bound to exactly num, so lines are expected in ascending num order; a
                 ' lower num would shrink the arrays.
@@ -228,22 +227,18 @@ Partial Public Class Form6
                         For Each last In varesterno
                             If dbt > 0 Then
 
-                                Dim altronumero As String
                                 ' The radio index joins the digits of num and dbt; field 3, option
                                 ' 2 gives 32. ocp1 must already be large enough.
-                                altronumero = (num & dbt)
-
-                                Dim widget3 As Object
-                                widget3 = CDbl(altronumero)
-                                ocp1(widget3) = New RadioButton
+                                Dim chiave As Object = CDbl(num & dbt)
+                                ocp1(chiave) = New RadioButton
                                 ' All radios of one field share opp1(num), so they form one
                                 ' exclusive group.
-                                ocp1(widget3).Parent = opp1(num)
-                                ocp1(widget3).Margin = New System.Windows.Forms.Padding(3, 3, 3, 10)
-                                ocp1(widget3).Name = (String.Format("Fp" & formazioni & "-{0}-" & dbt, num))
-                                ocp1(widget3).Width = 50
-                                ocp1(widget3).Text = last
-                                AddHandler ocp1(widget3).Click, AddressOf attivadisattiva
+                                ocp1(chiave).Parent = opp1(num)
+                                ocp1(chiave).Margin = New System.Windows.Forms.Padding(3, 3, 3, 10)
+                                ocp1(chiave).Name = (String.Format("Fp" & formazioni & "-{0}-" & dbt, num))
+                                ocp1(chiave).Width = 50
+                                ocp1(chiave).Text = last
+                                AddHandler ocp1(chiave).Click, AddressOf attivadisattiva
                             End If
                             dbt = dbt + 1
                         Next

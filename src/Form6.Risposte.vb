@@ -5,7 +5,6 @@ Partial Public Class Form6
 
     Public Sub caricalelementiocra()
 
-        Dim stringa As String
         Dim preparaazione As Object
         Dim insieme1 As Object
         Dim corrente3 As Object
@@ -16,7 +15,7 @@ Partial Public Class Form6
         Dim dtr3 As OleDbDataReader
 
 
-        Dim tb1qui As Object
+        Dim chiave As Object
         Dim inpanelop As Object
 
         Dim strConnection4 As String = "Provider=Microsoft.JET.OLEDB.4.0;Data Source="
@@ -32,11 +31,7 @@ Partial Public Class Form6
 
         comandolocale3 = New OleDbCommand(sqltext4, objConnection4)
 
-        Dim totale3 As Object
-
-        totale3 = comandolocale3.ExecuteScalar
-
-        Dim str11 As Object = totale3
+        Dim str11 As Object = comandolocale3.ExecuteScalar
 
         ppiena = str11
 
@@ -75,18 +70,18 @@ Partial Public Class Form6
                 ' field 2 "kind--option--option...", field 5 the value kept in osext.
                 tmiosplit = Split(stqmio, ";")
 
-                miomsplit = Split(CStr(tmiosplit(0)), ".")
+                miomsplit = Split(tmiosplit(0), ".")
                 detect1 = miomsplit(0)
 
                 ' Number 0 marks a line that creates no control; numbers above 0 are also the
                 ' control's column position plus one in the saved row.
-                control3 = CInt(CDbl(miomsplit(1)))
+                control3 = CInt(miomsplit(1))
 
                 c = tmiosplit(1)
 
                 str5 = tmiosplit(2)
 
-                insieme1 = Split(CStr(str5), "--")
+                insieme1 = Split(str5, "--")
 
                 conta4 = 0
 
@@ -190,23 +185,21 @@ Partial Public Class Form6
                                 ' The radio index joins the control number and option number as
                                 ' digits, e.g. control 12, option 2 gives "122", so ocp1 is
                                 ' indexed by that concatenated value.
-                                stringa = CStr(control3) + CStr(conta4)
+                                chiave = CDbl(control3 & conta4)
 
-                                tb1qui = CDbl(stringa)
-
-                                ocp1(tb1qui).Parent = opp1(control3)
-                                ocp1(tb1qui).Margin = New Padding(3, 3, 3, 10)
+                                ocp1(chiave).Parent = opp1(control3)
+                                ocp1(chiave).Margin = New Padding(3, 3, 3, 10)
                                 ' The saved choice for a radio group is stored as
                                 ' "Fp<sheet>-<control>-<option>", e.g. formazioni 15, control 12,
                                 ' option 2 gives "Fp15-12-2"; a radio is checked only when the
                                 ' column text matches exactly.
-                                inpanelop = String.Format("Fp" & CStr(formazioni) & "-{0}-" & conta4, control3)
+                                inpanelop = String.Format("Fp" & formazioni & "-{0}-" & conta4, control3)
 
                                 If str11 > 0 Then
 
                                     If dtr3(control3 - 1).ToString = inpanelop Then
 
-                                        ocp1(tb1qui).Checked = True
+                                        ocp1(chiave).Checked = True
 
                                     End If
                                 End If
@@ -238,12 +231,9 @@ Partial Public Class Form6
     End Sub
 
     Private Sub TreeView1_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
-        Dim oo As Object
-        oo = CInt(e.Node.Name)
-
         ' Node names must parse as integers; ciclochiuso holds the record id minus one, and the
         ' queries add one back.
-        ciclochiuso = oo - 1
+        ciclochiuso = CInt(e.Node.Name) - 1
 
 
         azionecorrente = CInt(e.Node.Name)
@@ -317,7 +307,6 @@ Partial Public Class Form6
         Dim cn1 As OleDbConnection
         Dim cicloc As Object
         Dim comandolocale As OleDbCommand
-        Dim comandolocale1 As OleDbCommand
         Dim str1 As Object
         Dim dtr As OleDbDataReader
 
@@ -333,9 +322,6 @@ Partial Public Class Form6
         cn1 = New OleDbConnection(strConnection1)
 
         cn1.Open()
-        Dim sqltext7 As String
-
-        comandolocale1 = New OleDbCommand(sqltext7, cn1)
 
 
 

@@ -59,8 +59,7 @@ Partial Public Class Form6
         ' decide whether Buttons 4 to 8 are enabled. Only table 7 also sets ricarica.
         stringa = "SELECT COUNT(*) FROM 7 WHERE id= " & ciclochiuso + 1
         com = New OleDb.OleDbCommand(stringa, connqq)
-        Dim varstoria4 = com.ExecuteScalar
-        Dim varstoria5 = varstoria4
+        Dim varstoria5 = com.ExecuteScalar
         connqq.Close()
         If varstoria5 > 0 Then
             Button4.Enabled = True
@@ -72,8 +71,7 @@ Partial Public Class Form6
         connqq.Open()
         stringa = "SELECT COUNT(*) FROM 8 WHERE id= " & ciclochiuso + 1
         com = New OleDb.OleDbCommand(stringa, connqq)
-        varstoria4 = com.ExecuteScalar
-        varstoria5 = varstoria4
+        varstoria5 = com.ExecuteScalar
         connqq.Close()
         If varstoria5 > 0 Then
             Button5.Enabled = True
@@ -83,8 +81,7 @@ Partial Public Class Form6
         connqq.Open()
         stringa = "SELECT COUNT(*) FROM 9 WHERE id= " & ciclochiuso + 1
         com = New OleDb.OleDbCommand(stringa, connqq)
-        varstoria4 = com.ExecuteScalar
-        varstoria5 = varstoria4
+        varstoria5 = com.ExecuteScalar
         connqq.Close()
         If varstoria5 > 0 Then
             Button6.Enabled = True
@@ -94,8 +91,7 @@ Partial Public Class Form6
         connqq.Open()
         stringa = "SELECT COUNT(*) FROM 10 WHERE id= " & ciclochiuso + 1
         com = New OleDb.OleDbCommand(stringa, connqq)
-        varstoria4 = com.ExecuteScalar
-        varstoria5 = varstoria4
+        varstoria5 = com.ExecuteScalar
         connqq.Close()
         If varstoria5 > 0 Then
             Button7.Enabled = True
@@ -106,8 +102,7 @@ Partial Public Class Form6
         connag.Open()
         stringa = "SELECT COUNT(*) FROM 11 WHERE id= " & ciclochiuso + 1
         com = New OleDb.OleDbCommand(stringa, connag)
-        varstoria4 = com.ExecuteScalar
-        varstoria5 = varstoria4
+        varstoria5 = com.ExecuteScalar
         connag.Close()
         If varstoria5 > 0 Then
             Button8.Enabled = True
@@ -127,8 +122,7 @@ Partial Public Class Form6
         ' below. When it is 0, Read() finds no row and all controls stay empty.
         stringa = "SELECT COUNT(*) FROM " & formazioni & " Where id = " & ciclochiuso + 1
         com = New OleDb.OleDbCommand(stringa, connag)
-        varstoria4 = com.ExecuteScalar
-        varstoria5 = varstoria4
+        varstoria5 = com.ExecuteScalar
         stringa = "SELECT * FROM " & formazioni & " Where id = " & ciclochiuso + 1
         com = New OleDb.OleDbCommand(stringa, connag)
         myreader2 = com.ExecuteReader
@@ -487,27 +481,25 @@ Partial Public Class Form6
                                 ' The key is the digits of position and choice joined, not a sum.
                                 ' Position 1, choice 1 gives 11, and position 12, choice 3 gives
                                 ' 123.
-                                Dim varopz = posizione & contatot
-                                Dim vart = varopz
-                                Dim vart1 = CDbl(vart)
-                                cp1(vart1) = New RadioButton()
-                                cp1(vart1).Parent = pp1(posizione)
-                                cp1(vart1).Margin = New Padding(3, 3, 3, 10)
-                                cp1(vart1).AutoSize = True
+                                Dim chiave = CDbl(posizione & contatot)
+                                cp1(chiave) = New RadioButton()
+                                cp1(chiave).Parent = pp1(posizione)
+                                cp1(chiave).Margin = New Padding(3, 3, 3, 10)
+                                cp1(chiave).AutoSize = True
                                 ' Names follow "Fp<form>-<position>-<choice>", such as "Fp18-1-2".
                                 ' The saved column stores the checked button's name, which is
                                 ' compared here.
-                                cp1(vart1).Name = String.Format("Fp" & formazioni & "-{0}-" & contatot, posizione)
+                                cp1(chiave).Name = String.Format("Fp" & formazioni & "-{0}-" & contatot, posizione)
                                 If varstoria5 > 0 Then
                                     ' ToString turns a null column into "", which matches no name,
                                     ' so nothing is checked.
-                                    If myreader2(posizione - 1).ToString = cp1(vart1).Name Then
-                                        cp1(vart1).Checked = True
+                                    If myreader2(posizione - 1).ToString = cp1(chiave).Name Then
+                                        cp1(chiave).Checked = True
                                         If formazioni = 18 And posizione = 1 Then
                                             ' Key 11 is position 1, choice 1. Storing it selects
                                             ' the first length list for positions 8 and 13. The
                                             ' other choice of position 1 selects the second.
-                                            If vart1 = 11 Then
+                                            If chiave = 11 Then
                                                 contat3 = 1
                                             Else
                                                 contat3 = 2
@@ -515,10 +507,10 @@ Partial Public Class Form6
                                         End If
                                     End If
                                 End If
-                                cp1(vart1).Width = 50
-                                cp1(vart1).Text = scel.ToString
-                                AddHandler cp1(vart1).MouseHover, AddressOf evidenzia
-                                AddHandler cp1(vart1).Click, AddressOf attivadisattiva
+                                cp1(chiave).Width = 50
+                                cp1(chiave).Text = scel.ToString
+                                AddHandler cp1(chiave).MouseHover, AddressOf evidenzia
+                                AddHandler cp1(chiave).Click, AddressOf attivadisattiva
                             End If
                             contatot += 1
                         Next
