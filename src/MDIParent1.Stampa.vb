@@ -17,18 +17,18 @@ Partial Public Class MDIParent1
         Dim connezione1 As Object = "Provider=Microsoft.JET.OLEDB.4.0;Data Source="
         connezione1 = connezione1 & nomefera
         Dim contatoreform As Object
-        Dim elseh As Object
+        Dim fine18 As Object
         Dim uno As Object
         Dim contatoregen As Object
         Dim puntoPOOL As Object
-        Dim elsep As Object
+        Dim tipo As Object
         Dim lista As Object
-        Dim elseid3 As Object
+        Dim campotipo As Object
         Dim split5 As Object
-        Dim elsedata As Object
+        Dim nomeazione As Object
         Dim mags As OleDbDataReader
         Dim nominativo As Object
-        Dim elsedato As Object
+        Dim campi As Object
         Dim parole As Object
         Dim pos As sharpPDF.Elements.pdfImageReference
         Dim dato1 As Object
@@ -36,11 +36,11 @@ Partial Public Class MDIParent1
         Dim ancora As Object
         Dim y As Object
         Dim splt As Object
-        Dim elsecontrolliteor As Object
+        Dim contavoci As Object
         Dim contatoreparametri As Object
-        Dim elsenazionalita As Object
+        Dim descrizione As Object
         Dim split4 As Object
-        Dim elseid As Object
+        Dim numeroazione As Object
         Dim nomefile As Object
         Dim Numero_di_pagina As Object = 1
         Dim contatore41 As Object
@@ -59,8 +59,7 @@ Partial Public Class MDIParent1
         Dim teorata As Object
         Dim verifica As Object
         Dim x As Object
-        Dim contoo As Object
-        Dim elsenfile As Object
+        Dim riga As Object
         Dim query19 As String
         Dim dato2 As Object
         Dim stampa3 As Object
@@ -80,11 +79,11 @@ Partial Public Class MDIParent1
         Dim ripeti As Object
         Dim dato As String
         Dim ordine As Integer
-        Dim mioftp As StreamReader
+        Dim lettore As StreamReader
         Dim generalevalida6 As Integer
         Dim ordine2 As Integer
         Dim dato4 As String
-        Dim mioftp4 As StreamReader
+        Dim lettore4 As StreamReader
         Dim value As Object
         Dim value2 As Object
         Dim value3 As Object
@@ -116,8 +115,7 @@ Partial Public Class MDIParent1
             nconnezione1.Open()
             query19 = "SELECT COUNT(*) FROM " & oo
             ncomando1 = New OleDbCommand(query19, nconnezione1)
-            contoo = ncomando1.ExecuteScalar()
-            conte = contoo
+            conte = ncomando1.ExecuteScalar()
             ' The footer goes on the page about to be left, before addPage replaces page. The
             ' first break gives the cover the number 1.
             If conte > 0 Then
@@ -136,34 +134,34 @@ Partial Public Class MDIParent1
             stampa2 = ""
             ' The folder depends on variabilelingua, but the file name always ends in "-it.txt".
             ' oo serves both as the table name and as the number of the definition file.
-            mioftp = New StreamReader(My.Computer.FileSystem.SpecialDirectories _
+            lettore = New StreamReader(My.Computer.FileSystem.SpecialDirectories _
                   .AllUsersApplicationData & "\Lingua\" & variabilelingua & "\f" & oo & "-it.txt", System.Text.Encoding.UTF8)
             ncontrolli4 = 0
             Do
-                dato = mioftp.ReadLine()
-                elsenfile = ""
+                dato = lettore.ReadLine()
+                riga = ""
                 ' A Nothing string compares equal to "" in VB. Blank lines and the Nothing
                 ' returned at end of file therefore both skip the parse, but the cursor below
                 ' still moves down 20 for each of them.
                 If dato <> "" Then
-                    elsedato = Split(dato, ";")
-                    y = elsedato(0)
+                    campi = Split(dato, ";")
+                    y = campi(0)
                     splt = Split(y, ".")
                     dato1 = splt(0)
                     ordine = splt(1)
-                    dato2 = elsedato(1)
-                    elseid3 = elsedato(2)
-                    lista = Split(elseid3, "--")
-                    elsecontrolliteor = 0
+                    dato2 = campi(1)
+                    campotipo = campi(2)
+                    lista = Split(campotipo, "--")
+                    contavoci = 0
                     For Each elem As Object In lista
-                        If elsecontrolliteor = 0 Then
-                            elsep = elem
+                        If contavoci = 0 Then
+                            tipo = elem
                         Else
                             ' lim has slots 0 to 100, so a definition line may list at most 100
                             ' options after its type.
-                            lim(elsecontrolliteor) = elem
+                            lim(contavoci) = elem
                         End If
-                        elsecontrolliteor = elsecontrolliteor + 1
+                        contavoci = contavoci + 1
                     Next
                     ' Each definition line has the form
                     ' "<a>.<ordine>;<label>;<type>--<option1>--<option2>...". An ordine of 0 makes
@@ -178,13 +176,13 @@ Partial Public Class MDIParent1
                             page.addText(dato2.ToString, inizioriga, finecicloriga, document.getFontReference(sharpPDF.Enumerators.predefinedFont.csHelveticaBold), 10)
                             stampa1 = ""
                         Case Is > 0
-                            If elsep = "tb" Then
+                            If tipo = "tb" Then
                                 If conte > 0 Then
                                     stampa1 = dato2.ToString
                                     stampa2 = mags(ordine - 1)
                                 End If
                             End If
-                            If elsep = "cb" Then
+                            If tipo = "cb" Then
                                 If conte > 0 Then
                                     stampa1 = dato2.ToString
                                     ' A cb value must contain "--". The text after the first "--"
@@ -193,7 +191,7 @@ Partial Public Class MDIParent1
                                     stampa2 = split4(1)
                                 End If
                             End If
-                            If elsep = "op" Then
+                            If tipo = "op" Then
                                 If conte > 0 Then
                                     stampa1 = dato2.ToString
                                     stampa2 = ""
@@ -210,14 +208,14 @@ Partial Public Class MDIParent1
                             End If
                     End Select
                     If stampa1 <> "" Then
-                        elsenfile = stampa1 & ": " & stampa2
-                        page.addText(elsenfile, inizioriga, finecicloriga, document.getFontReference(sharpPDF.Enumerators.predefinedFont.csHelvetica), 8)
+                        riga = stampa1 & ": " & stampa2
+                        page.addText(riga, inizioriga, finecicloriga, document.getFontReference(sharpPDF.Enumerators.predefinedFont.csHelvetica), 8)
                     End If
                 End If
                 inizioriga = 10
                 finecicloriga = finecicloriga - 20
             Loop Until dato Is Nothing
-            mioftp.Close()
+            lettore.Close()
             nconnezione1.Close()
 
         Next
@@ -225,8 +223,7 @@ Partial Public Class MDIParent1
         nconnezione1.Open()
         query19 = "SELECT COUNT(*) FROM 5"
         ncomando1 = New OleDbCommand(query19, nconnezione1)
-        contoo = ncomando1.ExecuteScalar()
-        conte = contoo
+        conte = ncomando1.ExecuteScalar()
         If conte > 0 Then
             contatore41 = contatore41 + 1
             page.addText(generale(7) & contatore41, 300, 10, document.getFontReference(sharpPDF.Enumerators.predefinedFont.csHelvetica), 8)
@@ -257,16 +254,16 @@ Partial Public Class MDIParent1
             finecicloriga = finecicloriga - 20
             stampa1 = ""
             stampa2 = ""
-            elseid = mags(0)
-            page.addText(generale(9) & ": " & elseid, inizioriga, finecicloriga, document.getFontReference(sharpPDF.Enumerators.predefinedFont.csHelvetica), 8)
+            numeroazione = mags(0)
+            page.addText(generale(9) & ": " & numeroazione, inizioriga, finecicloriga, document.getFontReference(sharpPDF.Enumerators.predefinedFont.csHelvetica), 8)
             inizioriga = 10
             finecicloriga = finecicloriga - 20
-            elsedata = mags(1)
-            page.addText(generale(10) & ": " & elsedata, inizioriga, finecicloriga, document.getFontReference(sharpPDF.Enumerators.predefinedFont.csHelvetica), 8)
+            nomeazione = mags(1)
+            page.addText(generale(10) & ": " & nomeazione, inizioriga, finecicloriga, document.getFontReference(sharpPDF.Enumerators.predefinedFont.csHelvetica), 8)
             inizioriga = 10
             finecicloriga = finecicloriga - 20
-            elsenazionalita = mags(2)
-            page.addText(generale(11) & ": " & elsenazionalita, inizioriga, finecicloriga, document.getFontReference(sharpPDF.Enumerators.predefinedFont.csHelvetica), 8)
+            descrizione = mags(2)
+            page.addText(generale(11) & ": " & descrizione, inizioriga, finecicloriga, document.getFontReference(sharpPDF.Enumerators.predefinedFont.csHelvetica), 8)
             inizioriga = 10
             finecicloriga = finecicloriga - 20
             nominativo = mags(4) & " " & mags(5)
@@ -301,7 +298,7 @@ Partial Public Class MDIParent1
         ' the For loop visits tables 6 to 18 in order.
         While ncontform4.Read
             contatoreform = 0
-            elseh = 0
+            fine18 = 0
             For generalevalida6 = 6 To 18
                 nconnezione1.Open()
 
@@ -310,8 +307,7 @@ Partial Public Class MDIParent1
                 query19 = "SELECT COUNT(*) FROM " & generalevalida6 & " where id = ?"
                 ncomando1 = New OleDbCommand(query19, nconnezione1)
                 ncomando1.Parameters.AddWithValue("?", ncontform4("id"))
-                contoo = ncomando1.ExecuteScalar()
-                conte = contoo
+                conte = ncomando1.ExecuteScalar()
                 If conte > 0 Then
                     contatore41 = contatore41 + 1
                     page.addText(generale(7) & contatore41, 300, 10, document.getFontReference(sharpPDF.Enumerators.predefinedFont.csHelvetica), 8)
@@ -325,14 +321,14 @@ Partial Public Class MDIParent1
                 mags = ncomando1.ExecuteReader()
                 mags.Read()
                 ' Only table 18 is read for "fine". The Try turns a missing column, or no matching
-                ' row, into "0". elseh is reset to 0 for each record at the start of the loop.
+                ' row, into "0". fine18 is reset to 0 for each record at the start of the loop.
                 If generalevalida6 > 16 Then
                     If generalevalida6 = 18 Then
-                        elseh = "0"
+                        fine18 = "0"
                         Try
-                            elseh = mags("fine")
+                            fine18 = mags("fine")
                         Catch
-                            elseh = "0"
+                            fine18 = "0"
                         End Try
                     End If
                 End If
@@ -343,29 +339,29 @@ Partial Public Class MDIParent1
                 ' still get the row count, page break and row read above, but nothing from them is
                 ' printed.
                 If generalevalida6 < 12 Or generalevalida6 = 18 Then
-                    mioftp4 = New StreamReader(My.Computer.FileSystem.SpecialDirectories _
+                    lettore4 = New StreamReader(My.Computer.FileSystem.SpecialDirectories _
                    .AllUsersApplicationData & "\Lingua\" & variabilelingua & "\f" & generalevalida6 & "-it.txt", System.Text.Encoding.UTF8)
                     ncontrolli4 = 0
                     Do
 
-                        dato4 = mioftp4.ReadLine()
+                        dato4 = lettore4.ReadLine()
                         If dato4 <> "" Then
-                            elsedato = Split(dato4, ";")
-                            y = elsedato(0)
+                            campi = Split(dato4, ";")
+                            y = campi(0)
                             splt = Split(y, ".")
                             dato1 = splt(0)
                             ordine2 = splt(1)
-                            dato2 = elsedato(1)
-                            elseid3 = elsedato(2)
-                            lista = Split(elseid3, "--")
-                            elsecontrolliteor = 0
+                            dato2 = campi(1)
+                            campotipo = campi(2)
+                            lista = Split(campotipo, "--")
+                            contavoci = 0
                             For Each elem2 As Object In lista
-                                If elsecontrolliteor = 0 Then
-                                    elsep = elem2
+                                If contavoci = 0 Then
+                                    tipo = elem2
                                 Else
-                                    lim(elsecontrolliteor) = elem2
+                                    lim(contavoci) = elem2
                                 End If
-                                elsecontrolliteor = elsecontrolliteor + 1
+                                contavoci = contavoci + 1
                             Next
                             If ordine2 = 0 Then
                                 inizioriga = 10
@@ -374,7 +370,6 @@ Partial Public Class MDIParent1
                                 ' The heading shows the label followed by the record's column "1"
                                 ' from table 5.
                                 page.addText(dato2.ToString & " " & ncontform4("1"), inizioriga, finecicloriga, document.getFontReference(sharpPDF.Enumerators.predefinedFont.csHelveticaBold), 10)
-                                stampa3 = ""
                                 stampa3 = ""
                                 If generalevalida6 = 18 Then
                                     ' The heading of table 18 is followed by whatever risultatolm
@@ -412,22 +407,22 @@ Partial Public Class MDIParent1
                             ' Inside the block above, this test lets tables 6 to 11 always print
                             ' their fields. Table 18 prints its fields only when its "fine" column
                             ' was read as 1. Headings print whatever the outcome.
-                            If generalevalida6 <= 13 Or elseh = "1" Then
+                            If generalevalida6 <= 13 Or fine18 = "1" Then
                                 If ordine2 > 0 Then
-                                    If elsep = "tb" Then
+                                    If tipo = "tb" Then
                                         If conte > 0 Then
                                             stampa1 = dato2.ToString
                                             stampa2 = mags(ordine2 - 1)
                                         End If
                                     End If
-                                    If elsep = "cb" Then
+                                    If tipo = "cb" Then
                                         If conte > 0 Then
                                             stampa1 = dato2.ToString
                                             split4 = Split(mags(ordine2 - 1).ToString, "--")
                                             stampa2 = split4(1)
                                         End If
                                     End If
-                                    If elsep = "op" Then
+                                    If tipo = "op" Then
                                         If conte > 0 Then
                                             stampa1 = dato2.ToString
                                             stampa2 = ""
@@ -533,7 +528,7 @@ Partial Public Class MDIParent1
                             End If
                         End If
                     Loop Until dato4 Is Nothing
-                    mioftp4.Close()
+                    lettore4.Close()
 
                 End If
                 nconnezione1.Close()
@@ -551,8 +546,7 @@ Partial Public Class MDIParent1
                     query19 = "SELECT COUNT(*) FROM 18"
                     nconnezione1.Open()
                     ncomando1 = New OleDbCommand(query19, nconnezione1)
-                    contoo = ncomando1.ExecuteScalar()
-                    conte = contoo
+                    conte = ncomando1.ExecuteScalar()
                     If conte = 0 Then
                         contatore41 = contatore41 + 1
                         page.addText(generale(7) & contatore41, 300, 10, document.getFontReference(sharpPDF.Enumerators.predefinedFont.csHelvetica), 8)
