@@ -22,8 +22,6 @@ Public Class Form11
         Dim rs As OleDbDataReader
         Dim cmd = New OleDbCommand(str, conn)
         rs = cmd.ExecuteReader()
-        Dim conta As Object = 0
-
         While (rs.Read())
             ' The node key is the action id, which the node click later reads back as selsposta.
             TreeView1.Nodes.Add(rs.Item("id"), rs.Item("1"))
@@ -50,7 +48,6 @@ Public Class Form11
             Dim nomedb As String = "Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & nomefera
             Dim sel As Object
             Dim selid As Object
-            Dim count As Object
             Dim conn As OleDbConnection
             conn = New System.Data.OleDb.OleDbConnection(nomedb)
             conn.Open()
@@ -58,8 +55,7 @@ Public Class Form11
             Dim sql As String = "SELECT COUNT(*) FROM 5"
             Dim cmd As OleDbCommand
             cmd = New OleDbCommand(sql, conn)
-            count = cmd.ExecuteScalar()
-            selid = count
+            selid = cmd.ExecuteScalar()
             sel = Replace(e.Node.Text, "'", "''")
             conn.Close()
 
@@ -174,7 +170,7 @@ Public Class Form11
         Next
 
         MDIParent1.TreeView1.Nodes.Clear()
-        Dim newlinetre, newlinevaltre, newlinetreuno, newlinevaltreuno As String
+        Dim linea, nodon, testo, nodop As String
         Dim lines As String()
         Dim cont9 As Object
         Dim reader As StreamReader = New StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\trw.txt", System.Text.Encoding.UTF8)
@@ -182,19 +178,19 @@ Public Class Form11
         ' At end of file ReadLine returns Nothing, which compares equal to "" in Visual Basic, so
         ' the last pass adds nothing and the loop then ends.
         Do
-            newlinetre = reader.ReadLine()
-            lines = Split(newlinetre, ";")
+            linea = reader.ReadLine()
+            lines = Split(linea, ";")
             ' A non-empty line needs at least four fields separated by ";" or the indexing below
             ' throws.
-            If newlinetre <> "" Then
-                newlinevaltre = lines(0)
-                newlinevaltreuno = lines(1)
-                newlinetreuno = lines(2)
+            If linea <> "" Then
+                nodon = lines(0)
+                nodop = lines(1)
+                testo = lines(2)
                 cont9 = lines(3)
                 ' Lines whose second field is "0" are skipped, and only the line whose first field
                 ' is 7 gets the action list.
-                If newlinevaltreuno <> "0" Then
-                    If newlinevaltre = 7 Then
+                If nodop <> "0" Then
+                    If nodon = 7 Then
                         conn11.Open()
                         Dim str As String = "SELECT * FROM 5 order by id asc"
                         Dim rs As OleDbDataReader
@@ -212,7 +208,7 @@ Public Class Form11
                     End If
                 End If
             End If
-        Loop Until newlinetre Is Nothing
+        Loop Until linea Is Nothing
         reader.Close()
         MDIParent1.TreeView1.ExpandAll()
 
@@ -226,7 +222,6 @@ Public Class Form11
         Dim cmd11 As OleDbCommand
         cmd11 = New OleDbCommand(str1, conn11)
         rs1 = cmd11.ExecuteReader()
-        Dim conta1 As Object = 0
         While (rs1.Read())
             TreeView1.Nodes.Add(rs1.Item("id"), rs1.Item("1"))
             Form5.TreeView1.Nodes.Add(rs1.Item("id"), rs1.Item("1"))
@@ -342,7 +337,7 @@ Public Class Form11
         Next
 
         MDIParent1.TreeView1.Nodes.Clear()
-        Dim newlinetre, newlinevaltre, newlinetreuno, newlinevaltreuno As String
+        Dim linea, nodon, testo, nodop As String
         Dim lines As String()
         Dim cont9 As Object
         Dim reader As StreamReader = New StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\trw.txt", System.Text.Encoding.UTF8)
@@ -350,15 +345,15 @@ Public Class Form11
         ' Same rebuild as the move up: only the line whose first field is 7 gets the actions, with
         ' keys numbered from 1 in id order.
         Do
-            newlinetre = reader.ReadLine()
-            lines = Split(newlinetre, ";")
-            If newlinetre <> "" Then
-                newlinevaltre = lines(0)
-                newlinevaltreuno = lines(1)
-                newlinetreuno = lines(2)
+            linea = reader.ReadLine()
+            lines = Split(linea, ";")
+            If linea <> "" Then
+                nodon = lines(0)
+                nodop = lines(1)
+                testo = lines(2)
                 cont9 = lines(3)
-                If newlinevaltreuno <> "0" Then
-                    If newlinevaltre = 7 Then
+                If nodop <> "0" Then
+                    If nodon = 7 Then
                         conn11.Open()
                         Dim str As String = "SELECT * FROM 5 order by id asc"
                         Dim rs As OleDbDataReader
@@ -375,7 +370,7 @@ Public Class Form11
                     End If
                 End If
             End If
-        Loop Until newlinetre Is Nothing
+        Loop Until linea Is Nothing
         reader.Close()
 
 
@@ -391,7 +386,6 @@ Public Class Form11
         Dim cmd11 As OleDbCommand
         cmd11 = New OleDbCommand(str1, conn11)
         rs1 = cmd11.ExecuteReader()
-        Dim conta1 As Object = 0
         While (rs1.Read())
             TreeView1.Nodes.Add(rs1.Item("id"), rs1.Item("1"))
             Form5.TreeView1.Nodes.Add(rs1.Item("id"), rs1.Item("1"))
