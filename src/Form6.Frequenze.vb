@@ -2,7 +2,7 @@ Partial Public Class Form6
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Refills one condition dropdown from the choice index indiceca. ca has the form
+    ''' Refills one force-frequency dropdown from the choice index indiceca. ca has the form
     ''' "prefix-n". Only the prefixes Fp14 (cb1, right side) and Fp15 (ocb1, left side) with n of
     ''' 7, 9, 11, 13 or 15 are handled, and n is also the slot refilled. So that array must hold
     ''' filled entries up to index 15 before this runs. Any other ca leaves every list as it was.
@@ -15,16 +15,17 @@ Partial Public Class Form6
         ' group's options must be repeated in the other to keep them alike.
         If ar(0) = "Fp14" Then
             ' Example: "Fp14-7" with indiceca 4 turns cb1(7) into the blank entry plus four
-            ' instalment options.
+            ' shares of time.
             If ca = "Fp14-7" Then
-                ' Indices 2 and 3 get the discount list and 4 the instalment list. 0 and 1 get
+                ' Indices 2 and 3 (near-maximal, intense force) get the short frequencies and 4
+                ' (moderate force) the shares of time. 0 and 1 (no choice, no force) get
                 ' only the blank entry. Any other index keeps the current items.
                 If indiceca = 3 Or indiceca = 2 Then
                     ' Clearing first stops repeated calls from piling up duplicate entries. It
-                    ' also drops the current selection, so a condition must be chosen again after
-                    ' the payment type changes.
+                    ' also drops the current selection, so a frequency must be chosen again after
+                    ' the force changes.
                     cb1(7).Items.Clear()
-                    ' The blank entry is always item 0, so picking it means no condition. The real
+                    ' The blank entry is always item 0, so picking it means no frequency. The real
                     ' options start at item 1.
                     cb1(7).Items.Add("")
                     ' Fixed numbers and percentages sit between texts from generale, so only the
@@ -34,7 +35,7 @@ Partial Public Class Form6
                     cb1(7).Items.Add("5% " & generale(84))
                     cb1(7).Items.Add(generale(85) & " 10% " & generale(84))
                 End If
-                ' The instalment list has the same length as the discount list: five items
+                ' The shares of time are as many as the short frequencies: five items
                 ' counting the blank one.
                 If indiceca = 4 Then
                     cb1(7).Items.Clear()
@@ -44,7 +45,7 @@ Partial Public Class Form6
                     cb1(7).Items.Add(generale(87))
                     cb1(7).Items.Add(generale(88))
                 End If
-                ' These choices allow no condition, so the list is left holding only the blank
+                ' These choices allow no frequency, so the list is left holding only the blank
                 ' entry.
                 If indiceca = 0 Or indiceca = 1 Then
                     cb1(7).Items.Clear()
@@ -153,7 +154,7 @@ Partial Public Class Form6
         ' Same scheme as the Fp14 group above, applied to the Fp15 values of the left side (ocb1).
         If ar(0) = "Fp15" Then
             If ca = "Fp15-7" Then
-                ' Same index rules as for Fp14: 2 and 3 discounts, 4 instalments, 0 and 1 blank
+                ' Same index rules as for Fp14: 2 and 3 short frequencies, 4 shares of time, 0 and 1 blank
                 ' only.
                 If indiceca = 3 Or indiceca = 2 Then
                     ocb1(7).Items.Clear()
