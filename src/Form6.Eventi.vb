@@ -300,15 +300,15 @@ Partial Public Class Form6
         Dim pezzetti = Split(sender.name, "-")
         Dim ida
 
-        Static fff As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
-        Static fff2 As New Font("Microsoft Sans Serif", 8, FontStyle.Regular)
+        Static grassetto As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
+        Static normale As New Font("Microsoft Sans Serif", 8, FontStyle.Regular)
 
 
         For i As Integer = 1 To ncontrolli4
             ' Labels missing from lb1 between 1 and ncontrolli4 are skipped instead of stopping
             ' the loop.
             Try
-                lb1(i).Font = fff2
+                lb1(i).Font = normale
             Catch ex As Exception
             End Try
 
@@ -316,7 +316,7 @@ Partial Public Class Form6
 
         ' The middle part of the name must be numeric, or CDbl throws.
         ida = CDbl(pezzetti(1))
-        lb1(ida).Font = fff
+        lb1(ida).Font = grassetto
     End Sub
 
     ''' <summary>
