@@ -35,7 +35,6 @@ Partial Public Class Form6
             Call singoli()
             vengoda = dacaricare
         Else
-            vengoda = vengoda
             ' The first press after a direct jump counts back from formazioni, e.g. 9 gives 8.
             ' Setting comandapuls makes later presses decrement dacaricare instead.
             dacaricare = formazioni - 1
@@ -101,9 +100,7 @@ Partial Public Class Form6
         If riapertura = 0 Then
             ' Matched on the exact tab caption, so renaming the tab disables the copy prompt.
             If TabControl1.SelectedTab.Text = "Attività ripetute con il lato sinistro" Then
-                Dim dam As Object
-                dam = MsgBox("Ripetere le risposte per date per il lato destro?", MsgBoxStyle.YesNo)
-                If dam = vbYes Then
+                If MsgBox("Ripetere le risposte per date per il lato destro?", MsgBoxStyle.YesNo) = vbYes Then
                     salvaparziale()
                 End If
             End If

@@ -113,7 +113,6 @@ Public Class Form8
         Dim c2 As OleDbCommand
         Dim c22 As OleDbCommand
         Dim n As OleDbDataReader
-        c2 = New OleDbCommand(sqll, m22)
         Dim o As OleDbDataReader
         sqll = "SELECT * FROM 5 order by id asc"
         c2 = New OleDbCommand(sqll, m22)

@@ -166,8 +166,6 @@ Partial Public Class MDIParent1
             Dim mydatareader As System.Data.OleDb.OleDbDataReader
             mydatareader = comandoSelect.ExecuteReader()
 
-            Dim conta1 As Object
-            conta1 = 0
             While mydatareader.Read()
 
 
@@ -197,8 +195,7 @@ Partial Public Class MDIParent1
         comandaf = 0
         ' While a card is being filled in, every tree click is refused.
         If stosumetodi = 1 Then
-            Dim Stringa2 As Object
-            Stringa2 = MsgBox("In questa fase non è possibile passare ad altra funzione senza interrompere la compilazione della scheda corrente, se si intende passare ad altra funzione chiudere la scheda corrente", MsgBoxStyle.OkOnly)
+            MsgBox("In questa fase non è possibile passare ad altra funzione senza interrompere la compilazione della scheda corrente, se si intende passare ad altra funzione chiudere la scheda corrente", MsgBoxStyle.OkOnly)
             Exit Sub
         End If
 

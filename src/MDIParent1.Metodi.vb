@@ -97,9 +97,7 @@ Partial Public Class MDIParent1
     ''' </summary>
     Public Sub verifiche(ByVal indice As Integer)
         Dim stringa, mycmd, mycnn, basebase As Object
-        Dim indica As Object
         Dim spl As StreamReader
-        indica = indice
         risultatoverifica(indice) = 0
         risultatoverifica1(indice) = 0
         'verifica indicazione NIOSH 1
@@ -112,7 +110,7 @@ Partial Public Class MDIParent1
         Str9 = ""
         mycnn = New OleDbConnection(stringa)
         mycnn.Open()
-        mycmd = New OleDbCommand("SELECT * FROM 22 where id=" & indica, mycnn)
+        mycmd = New OleDbCommand("SELECT * FROM 22 where id=" & indice, mycnn)
         basebase = mycmd.ExecuteReader()
         Dim st, sp As Object
         ' Only one row per id is expected, because somma and Str9 build up across rows.
@@ -174,7 +172,7 @@ Partial Public Class MDIParent1
         mycnn = New OleDbConnection(stringa)
         mycnn.Open()
 
-        mycmd = New OleDbCommand("SELECT * FROM 23 where id=" & indica, mycnn)
+        mycmd = New OleDbCommand("SELECT * FROM 23 where id=" & indice, mycnn)
 
         basebase = mycmd.ExecuteReader()
         While basebase.Read
@@ -245,8 +243,6 @@ Partial Public Class MDIParent1
         pc1 = New OleDbConnection(str)
         d1 = New OleDbConnection(str)
         d1.Open()
-        Dim mycmdall As String
-        mycmd = New OleDbCommand(mycmdall, d1)
         '********************
         mycmd = New OleDbCommand("SELECT * FROM 5 order by id asc", d1)
         Dim idc As Object

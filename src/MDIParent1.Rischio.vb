@@ -9,14 +9,13 @@ Partial Public Class MDIParent1
     ''' per-workstation flags, then lets the database overwrite each text when the matching step is
     ''' marked complete.
     ''' </summary>
-    Private Sub risulta(ByVal indicea As Integer)
+    Private Sub risulta(ByVal indice As Integer)
         Dim reader As OleDb.OleDbDataReader
         Dim myConnection As OleDb.OleDbConnection
         Dim myCommand As OleDb.OleDbCommand
-        Dim conStr As String = ("Provider=Microsoft.JET.OLEDB.4.0;Data Source=")
+        Dim conStr As String = "Provider=Microsoft.JET.OLEDB.4.0;Data Source="
         Dim fine, verifica, oca, nioshcalcolato, nioshprogetto, carico, prossimo, massacom, ocrad, spocras As Object
 
-        Dim indice As Object = indicea
         ' verifiche must run first, because the flag arrays read below are indexed by this id.
         verifiche(indice)
         risultatoniosh = ""
@@ -460,20 +459,10 @@ Partial Public Class MDIParent1
 
             Panel1.Visible = False
             Panel1.Visible = True
-            With Form2
-                .Hide()
-            End With
-            With Form3
-                .Hide()
-            End With
-            With Form4
-                .Hide()
-
-            End With
-            With Form5
-                .Hide()
-
-            End With
+            Form2.Hide()
+            Form3.Hide()
+            Form4.Hide()
+            Form5.Hide()
             cicli = 0
 
             ' The panel leaves 122 pixels for the menu and borders. For example, a form 800 high

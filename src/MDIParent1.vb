@@ -186,8 +186,6 @@ Partial Public Class MDIParent1
 
                 Dim dr1 As OleDb.OleDbDataReader
                 dr1 = datadapterproc1.ExecuteReader()
-                Dim conta As Integer
-                conta = 0
                 Do While dr1.Read()
                     ' Every row of table 5, in ascending id order, becomes one action node under
                     ' the node with key 3. That node must therefore be defined in trw.txt. For
@@ -310,8 +308,6 @@ Partial Public Class MDIParent1
 
         Dim dr1 As OleDb.OleDbDataReader
         dr1 = datadapterproc1.ExecuteReader()
-        Dim conta As Integer
-        conta = 0
         Do While dr1.Read()
             ' Same action nodes as in OpenFile: each row of table 5 becomes a child of node 3,
             ' with key "7" & id & "-azione".
