@@ -92,7 +92,7 @@ Partial Public Class MDIParent1
     End Sub
 
     ''' <summary>
-    ''' Decides whether NIOSH (table 22) and strain (table 23) apply to assessment indice. A flag of
+    ''' Decides whether NIOSH (table 22) and strain (table 23) apply to action indice. A flag of
     ''' 0 means the method does not apply, and the motivo arrays hold the reasons.
     ''' </summary>
     Public Sub verifiche(ByVal indice As Integer)

@@ -5,8 +5,8 @@ Partial Public Class MDIParent1
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Builds the localized risk texts for one workstation id. It first sets defaults from the
-    ''' per-workstation flags, then lets the database overwrite each text when the matching step is
+    ''' Builds the localized risk texts for one action id. It first sets defaults from the
+    ''' per-action flags, then lets the database overwrite each text when the matching step is
     ''' marked complete.
     ''' </summary>
     Private Sub risulta(ByVal indice As Integer)
@@ -419,7 +419,7 @@ Partial Public Class MDIParent1
         Dim testo As Object
         Dim stringaext As Array
         Dim nome, desc, livello As String
-        Dim immagine As Object
+        Dim tag As Object
         Dim ng As Integer
 
 
@@ -469,7 +469,7 @@ Partial Public Class MDIParent1
             ' gives a panel 678 high.
             Panel1.Height = .Height - 122
 
-            ' Each line holds nome;livello;desc;immagine. Livello "0" adds a root node. Any other
+            ' Each line holds nome;livello;desc;tag. Livello "0" adds a root node. Any other
             ' livello names the parent, which must appear earlier in the file.
             TreeView1.Nodes.Clear()
             lettura = New StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\trw.txt", System.Text.Encoding.UTF8)
@@ -482,13 +482,13 @@ Partial Public Class MDIParent1
                     nome = stringaext(0)
                     livello = stringaext(1)
                     desc = stringaext(2)
-                    immagine = stringaext(3)
+                    tag = stringaext(3)
                     If livello = "0" Then
                         ' nome and livello are used as indexes into a, so they must be numeric and
-                        ' within a's bounds. The node key is nome-immagine.
-                        a(nome) = TreeView1.Nodes.Add(nome & "-" & immagine, desc)
+                        ' within a's bounds. The node key is nome-tag.
+                        a(nome) = TreeView1.Nodes.Add(nome & "-" & tag, desc)
                     Else
-                        a(nome) = a(livello).Nodes.Add(nome & "-" & immagine, desc)
+                        a(nome) = a(livello).Nodes.Add(nome & "-" & tag, desc)
                     End If
 
 

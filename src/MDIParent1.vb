@@ -62,7 +62,7 @@ Partial Public Class MDIParent1
         TreeView1.Nodes.Clear()
 
         ' leggo il file txt della treeview
-        Dim tex As String
+        Dim linea As String
         Dim St As System.IO.StreamReader
         ' Each non-empty line of trw.txt needs at least four fields separated by ";": node key,
         ' parent key, text and a key suffix. A parent key of "0" makes a root node. Any other
@@ -70,29 +70,29 @@ Partial Public Class MDIParent1
         St = New System.IO.StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\" & "trw.txt", System.Text.Encoding.UTF8)
 
         Dim sp As Array
-        Dim es, tc, val As String
-        Dim vat
+        Dim nodon, nodop, testo As String
+        Dim tag
         Do
-            tex = St.ReadLine()
-            sp = Split(tex, ";")
+            linea = St.ReadLine()
+            sp = Split(linea, ";")
             ' In VB a Nothing string compares equal to "", so the read past the end of the file is
             ' skipped by the same test that skips blank lines.
-            If tex <> "" Then
-                es = sp(0)
-                tc = sp(1)
-                val = sp(2)
-                vat = sp(3)
+            If linea <> "" Then
+                nodon = sp(0)
+                nodop = sp(1)
+                testo = sp(2)
+                tag = sp(3)
 
-                If tc = "0" Then
-                    a(es) = TreeView1.Nodes.Add(es & "-" & vat, val)
+                If nodop = "0" Then
+                    a(nodon) = TreeView1.Nodes.Add(nodon & "-" & tag, testo)
 
                 Else
-                    a(es) = (a(tc).Nodes.Add(es & "-" & vat, val))
+                    a(nodon) = (a(nodop).Nodes.Add(nodon & "-" & tag, testo))
                 End If
 
             End If
 
-        Loop Until tex Is Nothing
+        Loop Until linea Is Nothing
         St.Close()
         TreeView1.ExpandAll()
         Try
@@ -150,28 +150,28 @@ Partial Public Class MDIParent1
             Panel1.Height = Me.Height - 105
 
             ' leggo il file txt della treeview
-            Dim tex, es, tc, val As String
+            Dim linea, nodon, nodop, testo As String
             Dim St As System.IO.StreamReader
             St = New System.IO.StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\" & "trw.txt", System.Text.Encoding.UTF8)
             Dim sp As Array
-            Dim vat
+            Dim tag
             Do
-                tex = St.ReadLine()
-                sp = Split(tex, ";")
-                If tex <> "" Then
-                    es = sp(0)
-                    tc = sp(1)
-                    val = sp(2)
-                    vat = sp(3)
-                    If tc = "0" Then
-                        a(es) = TreeView1.Nodes.Add(es & "-" & vat, val)
+                linea = St.ReadLine()
+                sp = Split(linea, ";")
+                If linea <> "" Then
+                    nodon = sp(0)
+                    nodop = sp(1)
+                    testo = sp(2)
+                    tag = sp(3)
+                    If nodop = "0" Then
+                        a(nodon) = TreeView1.Nodes.Add(nodon & "-" & tag, testo)
 
                     Else
-                        a(es) = (a(tc).Nodes.Add(es & "-" & vat, val))
+                        a(nodon) = (a(nodop).Nodes.Add(nodon & "-" & tag, testo))
                     End If
 
                 End If
-            Loop Until tex Is Nothing
+            Loop Until linea Is Nothing
             St.Close()
 
             If apertura = 1 Then
@@ -276,27 +276,27 @@ Partial Public Class MDIParent1
     ''' must name a database that can be opened.
     ''' </summary>
     Sub aggiorna()
-        Dim tex
+        Dim linea
         TreeView1.Nodes.Clear()
         Dim St As System.IO.StreamReader
         St = New System.IO.StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\Lingua\" & variabilelingua & "\" & "trw.txt", System.Text.Encoding.UTF8)
-        Dim es, tc, val, sp, vat
+        Dim nodon, nodop, testo, sp, tag
         Do
-            tex = St.ReadLine()
-            sp = Split(tex, ";")
-            If tex <> "" Then
-                es = sp(0)
-                tc = sp(1)
-                val = sp(2)
-                vat = sp(3)
+            linea = St.ReadLine()
+            sp = Split(linea, ";")
+            If linea <> "" Then
+                nodon = sp(0)
+                nodop = sp(1)
+                testo = sp(2)
+                tag = sp(3)
 
-                If tc = "0" Then
-                    a(es) = TreeView1.Nodes.Add(es & "-" & vat, val)
+                If nodop = "0" Then
+                    a(nodon) = TreeView1.Nodes.Add(nodon & "-" & tag, testo)
                 Else
-                    a(es) = (a(tc).Nodes.Add(es & "-" & vat, val))
+                    a(nodon) = (a(nodop).Nodes.Add(nodon & "-" & tag, testo))
                 End If
             End If
-        Loop Until tex Is Nothing
+        Loop Until linea Is Nothing
         St.Close()
         Dim conSTRING As String
         conSTRING = "Provider=Microsoft.JET.OLEDB.4.0;Data Source="
