@@ -18,8 +18,8 @@ Partial Public Class Form6
         opp7(cicli).Name = (String.Format("Fp" & formazioni & "-{0}", cicli))
         opp7(cicli).Left = 0
 
-        Dim txtint, primas, campodb, var(0 To 100) As String
-        Dim text_in As String
+        Dim etichetta, tipo, campotipo, var(0 To 100) As String
+        Dim linea As String
         Dim dbt As Object
         Dim num As Integer
         Dim stream As StreamReader
@@ -42,11 +42,11 @@ Partial Public Class Form6
         ' ReadLine returns Nothing at end of file. VB treats Nothing as equal to "" here, so that
         ' last pass builds nothing and the loop ends. Blank lines are skipped the same way.
         Do
-            text_in = stream.ReadLine
+            linea = stream.ReadLine
 
-            If text_in <> "" Then
+            If linea <> "" Then
 
-                Dim campi() As String = Split(text_in, ";")
+                Dim campi() As String = Split(linea, ";")
                 Dim param As Object = campi(0)
                 Dim prima() As String = Split(param, ".")
                 ' num is the field index into every control array. Each ReDim Preserve sets the
@@ -54,18 +54,18 @@ Partial Public Class Form6
                 ' lower num would shrink the arrays.
                 num = prima(1)
 
-                txtint = campi(1)
-                campodb = campi(2)
-                Dim varesterno() As String = Split(campodb, "--")
+                etichetta = campi(1)
+                campotipo = campi(2)
+                Dim voci() As String = Split(campotipo, "--")
                 dbt = 0
 
                 ' The first "--" part is the control kind (tb, cb or op). The rest are options,
                 ' kept in var(1..), which holds at most 100.
-                For Each last In varesterno
+                For Each voce In voci
                     If dbt = 0 Then
-                        primas = last
+                        tipo = voce
                     Else
-                        var(dbt) = last
+                        var(dbt) = voce
                     End If
                     dbt = dbt + 1
                 Next
@@ -80,7 +80,7 @@ Partial Public Class Form6
 
                     ' Counts every field line with num > 0, including kinds that build nothing.
                     ncontrolli4 += 1
-                    If primas = "tb" Then
+                    If tipo = "tb" Then
                         ReDim Preserve opp1(0 To num)
                         opp1(num) = New FlowLayoutPanel
                         opp1(num).Parent = opp7(cicli)
@@ -109,7 +109,7 @@ Partial Public Class Form6
                         End If
                         olb1(num).AutoSize = True
                         olb1(num).Parent = opp1(num)
-                        olb1(num).Text = txtint.ToString
+                        olb1(num).Text = etichetta.ToString
                         olb1(num).Name = (String.Format("l-{0}", num))
 
                         ' Turning AutoSize off after the text is set fixes the label to this size,
@@ -129,7 +129,7 @@ Partial Public Class Form6
                     End If
 
 
-                    If primas = "cb" Then
+                    If tipo = "cb" Then
                         ReDim Preserve opp1(0 To num)
                         opp1(num) = New FlowLayoutPanel
                         opp1(num).Parent = opp7(cicli)
@@ -157,7 +157,7 @@ Partial Public Class Form6
                         End If
                         olb1(num).AutoSize = True
                         olb1(num).Parent = opp1(num)
-                        olb1(num).Text = txtint.ToString
+                        olb1(num).Text = etichetta.ToString
                         olb1(num).Name = (String.Format("l-{0}", num))
                         olb1(num).AutoSize = False
                         olb1(num).Width = 468
@@ -176,18 +176,18 @@ Partial Public Class Form6
                         ' The kind token is replaced by an empty item, so combo index i matches
                         ' option i and index 0 means no choice.
                         dbt = 0
-                        For Each last In varesterno
+                        For Each voce In voci
                             If dbt = 0 Then
                                 ocb1(num).Items.Add("")
                             Else
-                                ocb1(num).Items.Add(last)
+                                ocb1(num).Items.Add(voce)
                             End If
                             dbt = dbt + 1
                         Next
 
                     End If
 
-                    If primas = "op" Then
+                    If tipo = "op" Then
 
                         ReDim Preserve opp1(0 To num)
                         opp1(num) = New FlowLayoutPanel
@@ -214,7 +214,7 @@ Partial Public Class Form6
                         End If
                         olb1(num).AutoSize = True
                         olb1(num).Parent = opp1(num)
-                        olb1(num).Text = txtint.ToString
+                        olb1(num).Text = etichetta.ToString
                         olb1(num).Name = (String.Format("l-{0}", num))
 
                         olb1(num).AutoSize = False
@@ -224,7 +224,7 @@ Partial Public Class Form6
 
                         dbt = 0
 
-                        For Each last In varesterno
+                        For Each voce In voci
                             If dbt > 0 Then
 
                                 ' The radio index joins the digits of num and dbt; field 3, option
@@ -237,7 +237,7 @@ Partial Public Class Form6
                                 ocp1(chiave).Margin = New System.Windows.Forms.Padding(3, 3, 3, 10)
                                 ocp1(chiave).Name = (String.Format("Fp" & formazioni & "-{0}-" & dbt, num))
                                 ocp1(chiave).Width = 50
-                                ocp1(chiave).Text = last
+                                ocp1(chiave).Text = voce
                                 AddHandler ocp1(chiave).Click, AddressOf attivadisattiva
                             End If
                             dbt = dbt + 1
@@ -248,7 +248,7 @@ Partial Public Class Form6
                 End If
 
             End If
-        Loop Until text_in Is Nothing
+        Loop Until linea Is Nothing
         ' Uses the num of the last field line read; a last num of 12 gives 960 pixels.
         opp7(cicli).Height = 80 * num
         stream.Close()

@@ -9,7 +9,7 @@ Partial Public Class Form6
         Dim insieme1 As Object
         Dim corrente3 As Object
         Dim conta4 As Object
-        Dim nomeopconta As Object
+        Dim tipo As Object
         Dim str1 As Object
         Dim comandolocale3 As OleDbCommand
         Dim dtr3 As OleDbDataReader
@@ -45,10 +45,10 @@ Partial Public Class Form6
 
 
 
-        Dim myInstance31 As New System.IO.StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData + "\Lingua\" & variabilelingua & "\f" & formazioni & "-it.txt", System.Text.Encoding.UTF8)
-        Dim stqmio As String
-        Dim tmiosplit As Object
-        Dim miomsplit As Object
+        Dim lettore As New System.IO.StreamReader(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData + "\Lingua\" & variabilelingua & "\f" & formazioni & "-it.txt", System.Text.Encoding.UTF8)
+        Dim linea As String
+        Dim campi As Object
+        Dim parti As Object
 
         Dim c As Object
         Dim str5 As Object
@@ -59,27 +59,27 @@ Partial Public Class Form6
 
         Do
 
-            stqmio = myInstance31.ReadLine()
+            linea = lettore.ReadLine()
 
             ' This check also ends processing at end of file: ReadLine returns Nothing there, and
             ' Nothing compares equal to "" in Visual Basic.
-            If stqmio <> "" Then
+            If linea <> "" Then
 
 
                 ' A language line is split on ";": field 0 is "name.number", field 1 a caption,
                 ' field 2 "kind--option--option...", field 5 the value kept in osext.
-                tmiosplit = Split(stqmio, ";")
+                campi = Split(linea, ";")
 
-                miomsplit = Split(tmiosplit(0), ".")
-                detect1 = miomsplit(0)
+                parti = Split(campi(0), ".")
+                detect1 = parti(0)
 
                 ' Number 0 marks a line that creates no control; numbers above 0 are also the
                 ' control's column position plus one in the saved row.
-                control3 = CInt(miomsplit(1))
+                control3 = CInt(parti(1))
 
-                c = tmiosplit(1)
+                c = campi(1)
 
-                str5 = tmiosplit(2)
+                str5 = campi(2)
 
                 insieme1 = Split(str5, "--")
 
@@ -88,7 +88,7 @@ Partial Public Class Form6
                 For Each corrente3 In insieme1
 
                     If conta4 = 0 Then
-                        nomeopconta = corrente3
+                        tipo = corrente3
                     Else
                         mioarray20(conta4) = corrente3
                     End If
@@ -102,10 +102,10 @@ Partial Public Class Form6
 
 
                 If control3 > 0 Then
-                    osext(control3) = tmiosplit(5)
+                    osext(control3) = campi(5)
 
                     ncontrolli4 = ncontrolli4 + 1
-                    If nomeopconta = "tb" Then
+                    If tipo = "tb" Then
 
                         If str11 > 0 Then
 
@@ -118,7 +118,7 @@ Partial Public Class Form6
 
                     End If
 
-                    If nomeopconta = "cb" Then
+                    If tipo = "cb" Then
 
 
                         ' These combos take their item list from the combo just before them, so
@@ -173,7 +173,7 @@ Partial Public Class Form6
 
 
                     End If
-                    If nomeopconta = "op" Then
+                    If tipo = "op" Then
 
                         conta4 = 0
 
@@ -218,9 +218,9 @@ Partial Public Class Form6
             End If
 
 
-        Loop While stqmio IsNot Nothing
+        Loop While linea IsNot Nothing
 
-        myInstance31.Close()
+        lettore.Close()
 
         objConnection4.Close()
         ' formazioni is switched to 16 only after the file for the current sheet has been read,
