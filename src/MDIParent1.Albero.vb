@@ -134,13 +134,13 @@ Partial Public Class MDIParent1
                 nodon = risultato(0)
                 nodop = risultato(1)
                 testo = risultato(2)
-                Dim a1 As Object = risultato(3)
+                Dim tag As Object = risultato(3)
 
                 If nodop = "0" Then
                     ' The node name is number-tag, which the click handler splits on "-".
-                    a(nodon) = TreeView1.Nodes.Add(nodon + "-" & a1, testo)
+                    a(nodon) = TreeView1.Nodes.Add(nodon + "-" & tag, testo)
                 Else
-                    a(nodon) = a(nodop).Nodes.Add(nodon + "-" & a1, testo)
+                    a(nodon) = a(nodop).Nodes.Add(nodon + "-" & tag, testo)
 
                 End If
             End If
